@@ -1,0 +1,345 @@
+Imports System.Runtime.InteropServices
+Imports System.Windows.Forms
+Imports VBShapeFile
+Imports CommonClasses
+
+Public Class ShapeFileReader
+    ''' <summary>
+    ''' These start far outside any real coordinate, so the first shape's bounds replace them.
+    ''' OpenFile never resets them, so a later call widens the existing box.
+    ''' </summary>
+    Public minX As Double = 99999999999.0
+    Public minY As Double = 99999999999.0
+    Public maxX As Double = -99999999999.0
+    Public maxY As Double = -99999999999.0
+    Public features As New List(Of List(Of PointD))
+    Private pFileName As String
+    Private pDefaultDirectory As String = "C:\"
+    Public GeometryType As Integer = -1
+    ''' <summary>
+    ''' When this is not -1, it replaces the type detected from the file. 1 copies line vertices and
+    ''' 2 applies ring closing.
+    ''' </summary>
+    Public GeometryTypeOverride As Integer = -1 'default when not specified
+    Public AttributeNames As List(Of String)
+    Public AttributeValues As ArrayList 'of rows or list of string lists
+
+    Public Property DefaultDirectory() As String
+        Get
+            Return pDefaultDirectory
+        End Get
+        Set(ByVal Value As String)
+            pDefaultDirectory = Value
+        End Set
+    End Property
+    Public Property FileName() As String
+        Get
+            Return pFileName
+        End Get
+        Set(ByVal Value As String)
+            pFileName = Value
+            'pFileName property to be used by the "OpenFile" method
+        End Set
+    End Property
+
+
+    ''' <summary>
+    ''' On OK, this stores the chosen path without its extension and remembers its folder for the
+    ''' next dialog. On Cancel, both are left unchanged.
+    ''' </summary>
+    Public Sub OpenFileDialog()
+        Dim mOpenFileDialog As New OpenFileDialog
+        Dim i As Integer
+        Try
+            With mOpenFileDialog
+                'open File Dialogbox
+                .InitialDirectory = pDefaultDirectory
+                .Filter = "Text files (*.shp)|*.shp|All files|*.*"
+
+                If .ShowDialog() = DialogResult.OK Then
+                    pFileName = .FileName 'FileName property of the OpenFileDialog
+                    i = FileName.LastIndexOf("\")
+                    ' Keeps the trailing backslash, so "C:\maps\roads.shp" gives "C:\maps\".
+                    pDefaultDirectory = FileName.Substring(0, i + 1)
+                Else
+                    Exit Sub
+                End If
+            End With
+        Catch exp As Exception
+            MessageBox.Show(exp.Message)
+        End Try
+        ' This drops the four-character ".shp" so SHPOpen and DBFOpen get the shared base name.
+        ' For example, "C:\maps\roads.shp" becomes "C:\maps\roads".
+        pFileName = FileName.Substring(0, (FileName.Length - 4))
+
+    End Sub
+    ''' <summary>
+    ''' Returns 0 when both files were read, 1 when SHPOpen or DBFOpen throws, and 2 when SHPGetInfo
+    ''' throws; failures are also shown to the user in a message box.
+    ''' </summary>
+    Public Function OpenFile() As Integer
+
+        Dim iLayer As Integer
+        Dim nShapeCount As Integer
+        Dim lShapeType As SHPDLL.ShapeType
+        Dim hDBFHandle As IntPtr
+        Dim iShape As Integer
+        Dim hSHP As IntPtr
+        Dim chFieldName As Integer
+        Dim chRecord As Integer
+        Dim chWidth As Integer
+        Dim pszFilename As String
+        Dim padfMinBound As Double()
+        Dim padfMaxBound As Double()
+        Dim dfMinBound As SHPDLL.SHPObject
+        Dim hEntity As IntPtr
+
+        Const dDistTolerance As Double = 0.01
+
+        pszFilename = pFileName
+        Try
+
+            ' The same base name opens both the .shp geometry and the .dbf attribute table.
+            hSHP = SHPDLL.SHPOpen(pszFilename, "rb")
+            hDBFHandle = SHPDLL.DBFOpen(pszFilename, "rb")
+
+        Catch
+            MsgBox(("Invalid Shape file name.  Error description= " & Err.Description))
+            OpenFile = 1
+            Exit Function
+        End Try
+
+        '###THIS SUBROUTINE RETURNS "invalid handle" DURING DEBUG MODE WHEN THE DEBUGGER IS FIRST INVOKED
+        'BUT WHEN RUN NORMALLY DOES RETURN A VALID HANDLE###
+
+        padfMinBound = New Double() {0, 0, 0, 0}
+        padfMaxBound = New Double() {0, 0, 0, 0}
+        Try
+            ' iLayer receives the entity count, which bounds the shape loop.
+            SHPDLL.SHPGetInfo(hSHP, iLayer, lShapeType, padfMinBound, padfMaxBound)
+        Catch
+            MsgBox("Invalid Shape file.  Error description = " & Err.Description)
+            OpenFile = 2
+            Exit Function
+        End Try
+
+        If GeometryTypeOverride = -1 Then
+            Select Case lShapeType
+                Case 1, 8, 11, 18, 21, 28
+                    GeometryType = 0 'polygon, for clsShapeFileReader
+                Case 3, 13, 23
+                    GeometryType = 1 'linestring, for clsShapeFileReader
+                Case 5, 15, 25
+                    GeometryType = 2 'point, for clsShapeFileReader
+                Case Else 'undefined
+                    ' Unlisted type codes leave GeometryType at -1. Then no vertices are copied,
+                    ' and only the envelope and attributes are read.
+                    GeometryType = -1 'minimum bounding rectangle used for file envelope
+            End Select
+        Else
+            GeometryType = GeometryTypeOverride
+        End If
+
+
+        ' This holds the attribute field count, not the shape count. It sizes chType and bounds
+        ' both field loops.
+        nShapeCount = SHPDLL.DBFGetFieldCount(hDBFHandle)
+        dfMinBound = New SHPDLL.SHPObject
+        Dim chType(nShapeCount) As SHPDLL.DBFFieldType
+
+        AttributeNames = New List(Of String) 'clear
+        Dim fieldTypeToPrint As Char
+        For chFieldName = 0 To nShapeCount - 1
+            ' A dBase field name is at most 11 characters, so 12 leaves room for the terminator.
+            Dim buffer As New System.Text.StringBuilder(12)
+            'as long as the list of fields for each shape will remain constant, 5/31/2007
+            chType(chFieldName) = SHPDLL.DBFGetFieldInfo(hDBFHandle, chFieldName, buffer, chWidth, chRecord)
+            ' Names are added in field order, so each name's index matches chFieldName in the
+            ' value rows.
+            AttributeNames.Add(buffer.ToString) 'for the problem with new file being smaller than the old one
+
+            fieldTypeToPrint = CStr(SHPDLL.DBFGetNativeFieldType(hDBFHandle, chFieldName))
+
+        Next chFieldName
+        AttributeValues = New ArrayList
+
+        Dim vertex As Double()
+        Dim vertex2 As Double()
+        Dim iLastPart As Integer
+
+        Dim rngV As PointD
+        Dim pointList As List(Of PointD)
+        Dim pointCount As Integer = 0
+
+        Dim attributes As List(Of String)
+
+        For iShape = 0 To iLayer - 1
+            hEntity = SHPDLL.SHPReadObject(hSHP, iShape)
+
+            Marshal.PtrToStructure(hEntity, CType(dfMinBound, SHPDLL.SHPObject))
+
+            ' Each shape's own bounds widen the file envelope.
+            If Me.minX > dfMinBound.dfXMin Then
+                Me.minX = dfMinBound.dfXMin
+            End If
+
+
+            If Me.minY > dfMinBound.dfYMin Then
+                Me.minY = dfMinBound.dfYMin
+            End If
+
+
+            If Me.maxX < dfMinBound.dfXMax Then
+                Me.maxX = dfMinBound.dfXMax
+            End If
+            If Me.maxY < dfMinBound.dfYMax Then
+                Me.maxY = dfMinBound.dfYMax
+            End If
+
+
+            'create list requided for shpid value
+            vertex = New Double(dfMinBound.nVertices - 1) {}
+            vertex2 = New Double(dfMinBound.nVertices - 1) {}
+            ' nVertices doubles are copied from native memory into managed arrays before the
+            ' geometry is built.
+            Marshal.Copy(dfMinBound.padfX, vertex, 0, dfMinBound.nVertices)
+            Marshal.Copy(dfMinBound.padfY, vertex2, 0, dfMinBound.nVertices)
+
+            pointList = New List(Of PointD)
+            rngV = New PointD
+
+            If (GeometryType = 2) Then
+                For inVerIdx = 0 To dfMinBound.nVertices - 1
+                    Dim p As New PointD
+                    If inVerIdx = 0 Then
+                        iLastPart = 0
+
+                        rngV.X = vertex(inVerIdx)
+                        rngV.Y = vertex2(inVerIdx)
+                        p.X = vertex(inVerIdx)
+                        p.Y = vertex2(inVerIdx)
+                        pointList.Add(p)
+                    Else
+                        ' The tolerance is applied to each axis separately, so dx = 0.005 with dy
+                        ' = 0.02 is not flagged. A flagged point only raises a warning and is
+                        ' still added.
+                        If Math.Abs(rngV.X - vertex(inVerIdx)) < (dDistTolerance) And Math.Abs(rngV.Y - vertex2(inVerIdx)) < (dDistTolerance) Then
+                            MsgBox("Warning. Found a point within one meter of the next one (but kept it)")
+
+
+                        End If
+                        p.X = vertex(inVerIdx)
+                        p.Y = vertex2(inVerIdx)
+                        pointList.Add(p)
+                        rngV.X = p.X
+                        rngV.Y = p.Y
+
+                        ' A part ends when the newest point equals the first point of the current
+                        ' part. For vertices A,B,C,A,D,E,D, iLastPart becomes 4 after index 3 and
+                        ' 7 after index 6. The index check keeps the first point of a part from
+                        ' matching itself.
+                        If ((pointList(iLastPart) = pointList(pointList.Count - 1)) And Not iLastPart = inVerIdx) Then
+                            iLastPart = pointList.Count
+                        End If
+                    End If
+                Next
+                ' If the count is past iLastPart, the last part never returned to its start, so
+                ' that start point is appended. A,B,C becomes A,B,C,A.
+                If pointList.Count <> iLastPart Then
+                    ' the last ring was not closed
+                    MsgBox("last ring was not closed so additional point added to close the polygon")
+
+                    pointList.Add(pointList(iLastPart))
+
+                End If
+            End If
+
+            If (GeometryType = 1) Then
+                For inVerIdx = 0 To dfMinBound.nVertices - 1
+                    Dim p As New PointD
+                    If inVerIdx = 0 Then
+                        iLastPart = 0
+
+                        rngV.X = vertex(inVerIdx)
+                        rngV.Y = vertex2(inVerIdx)
+                        p.X = vertex(inVerIdx)
+                        p.Y = vertex2(inVerIdx)
+                        pointList.Add(p)
+                    Else
+                        If Math.Abs(rngV.X - vertex(inVerIdx)) < (dDistTolerance) And Math.Abs(rngV.Y - vertex2(inVerIdx)) < (dDistTolerance) Then
+                            MsgBox("Warning.  Found a point within one meter of the next one (but kept it)")
+                        End If
+                        p.X = vertex(inVerIdx)
+                        p.Y = vertex2(inVerIdx)
+                        pointList.Add(p)
+                        rngV.X = p.X
+                        rngV.Y = p.Y
+
+                    End If
+
+                Next
+            End If
+
+
+            ' One list is added per shape, in shape order, even when it is empty.
+            features.Add(pointList)
+
+            'changed 5/31/2007 to get around feature had more attributes than the previous one
+
+            attributes = New List(Of String)
+
+
+            For chFieldName = 0 To nShapeCount - 1
+                Select Case chType(chFieldName)
+                    Case 2 'SHPT_DOUBLE
+                        ' A return of 0 means the field holds a value.
+                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, chFieldName) = 0 Then
+                            attributes.Add(CStr(SHPDLL.DBFReadDoubleAttribute(hDBFHandle, iShape, chFieldName)))
+                        Else
+                            attributes.Add(" ")
+                        End If
+                    Case 3 'SHPT_LOGICAL
+                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, chFieldName) = 0 Then
+                            attributes.Add(CStr(SHPDLL.DBFReadLogicalAttribute(hDBFHandle, iShape, chFieldName)))
+                        Else
+                            attributes.Add(" ")
+                        End If
+                    Case 1 'SHPT_INT
+                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, chFieldName) = 0 Then
+                            attributes.Add(CStr(SHPDLL.DBFReadIntegerAttribute(hDBFHandle, iShape, chFieldName)))
+                        Else
+                            attributes.Add(" ")
+                        End If
+
+                    Case 5 'SHPT_DATE
+                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, chFieldName) = 0 Then
+                            attributes.Add(CStr(SHPDLL.DBFReadDateAttribute(hDBFHandle, iShape, chFieldName)))
+                        Else
+                            attributes.Add(" ")
+                        End If
+
+                    Case 4 'SHPT_NULL
+                        ' A null, absent or unhandled value is stored as a single space, so each
+                        ' row keeps one entry per field.
+                        attributes.Add(" ")
+
+                    Case Else
+                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, chFieldName) = 0 Then
+                            attributes.Add(" ")
+                        Else
+                            attributes.Add(" ")
+                        End If
+                End Select
+
+                AttributeValues.Add(attributes)
+            Next
+
+        Next iShape
+
+        SHPDLL.SHPDestroyObject((hEntity))
+        ' Both native handles are released before success is reported.
+        SHPDLL.SHPClose(hSHP)
+        SHPDLL.DBFClose(hDBFHandle)
+        Return 0
+    End Function
+End Class
