@@ -330,9 +330,8 @@ Public Class ShapeFileReader
                             attributes.Add(" ")
                         End If
                 End Select
-
-                AttributeValues.Add(attributes)
             Next
+            AttributeValues.Add(attributes)
 
         Next iShape
 

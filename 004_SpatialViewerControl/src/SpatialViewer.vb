@@ -675,7 +675,7 @@ Public Class SpatialViewer
         Features(index) = pts
     End Sub
 
-    Private Sub chkCenter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCenter.CheckedChanged
+    Private Sub chkCenter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCenter.CheckedChanged, chkDrawNode.CheckedChanged
         PictureBox1.Refresh()
     End Sub
 
@@ -882,6 +882,14 @@ Public Class SpatialViewer
         End Set
     End Property
     ''' <summary>
+    ''' The values of GeometryType.
+    ''' </summary>
+    Public Enum GeometryTypes
+        Point = 0
+        Polyline = 1
+        Polygon = 2
+    End Enum
+    ''' <summary>
     ''' 0 = point
     ''' 1 = line
     ''' 2 = polygon
@@ -976,6 +984,125 @@ Public Class SpatialViewer
 #End Region
 
 #Region " Refresh Map Image "
+
+    ''' <summary>
+    ''' Draws the features by GeometryType: points as markers, lines as polylines, polygons ring by
+    ''' ring (holes stay open when filled), then the selection and the marks the check boxes ask for.
+    ''' </summary>
+    Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+        If Features Is Nothing OrElse Not Scale_value > 0 Then Exit Sub
+
+        Dim g As Graphics = e.Graphics
+        Dim Pen_selected As New System.Drawing.Pen(Color.Turquoise, 6)
+        Dim Pen_Unselected As New System.Drawing.Pen(Color.Red, 2)
+        Dim Pen_Ring As New System.Drawing.Pen(Color.Black, 2)
+        Dim Pen_Seg As New System.Drawing.Pen(Color.Blue, 4)
+        Dim Fill_Brush As New SolidBrush(Color.FromArgb(100, Color.Green))
+
+        For f As Integer = 0 To Features.Count - 1
+            Dim rings As List(Of List(Of PointD)) = Parts(Features(f))
+            Dim selected As Boolean = (f = SelectedFeature)
+            Dim pen As Pen = If(selected, Pen_selected, Pen_Unselected)
+
+            If GeometryType = 2 And (chkFillAll.Checked Or (chkFillSel.Checked And selected)) Then
+                ' Alternate filling leaves the holes open.
+                Dim path As New Drawing2D.GraphicsPath(Drawing2D.FillMode.Alternate)
+                For Each ring As List(Of PointD) In rings
+                    If ring.Count > 2 Then path.AddPolygon(ring.ConvertAll(AddressOf ToScreen).ToArray)
+                Next
+                g.FillPath(Fill_Brush, path)
+            End If
+
+            For r As Integer = 0 To rings.Count - 1
+                Dim ring As List(Of PointD) = rings(r)
+                Dim ptfs() As PointF = ring.ConvertAll(AddressOf ToScreen).ToArray
+                Select Case GeometryType
+                    Case 0
+                        For Each ptf As PointF In ptfs
+                            g.DrawRectangle(pen, ptf.X - 3, ptf.Y - 3, 6, 6)
+                        Next
+                    Case 1
+                        If ptfs.Length > 1 Then g.DrawLines(pen, ptfs)
+                    Case 2
+                        ' Within a selected feature only the selected ring, if any, is highlighted.
+                        If ptfs.Length < 2 Then
+                        ElseIf selected And SelectRing > -1 And SelectRing <> r Then
+                            g.DrawPolygon(Pen_Ring, ptfs)
+                        Else
+                            g.DrawPolygon(pen, ptfs)
+                        End If
+                End Select
+
+                For n As Integer = 0 To ring.Count - 1
+                    If chkDrawNode.Checked Then g.FillRectangle(Brushes.Black, ptfs(n).X - 2, ptfs(n).Y - 2, 4, 4)
+                    If chkMarkTol.Checked And n < ring.Count - 1 Then
+                        If Math.Sqrt((ring(n).X - ring(n + 1).X) ^ 2 + (ring(n).Y - ring(n + 1).Y) ^ 2) < Val(txtTol.Text) Then
+                            g.DrawEllipse(Pens.Magenta, ptfs(n).X - 6, ptfs(n).Y - 6, 12, 12)
+                        End If
+                    End If
+                    ' A ring's first node takes the node before its closing node as its neighbour;
+                    ' a line's end nodes have no angle.
+                    Dim A, c As PointD
+                    If GeometryType = 2 And n < ring.Count - 1 And ring.Count > 2 Then
+                        A = ring(If(n = 0, ring.Count - 2, n - 1))
+                        c = ring(n + 1)
+                    ElseIf GeometryType = 1 And n > 0 And n < ring.Count - 1 Then
+                        A = ring(n - 1)
+                        c = ring(n + 1)
+                    Else
+                        Continue For
+                    End If
+                    If chkMarkAngle.Checked AndAlso Math.Abs(GetAngle(A.X, A.Y, ring(n).X, ring(n).Y, c.X, c.Y)) < Val(txtAngle.Text) Then
+                        g.DrawEllipse(Pens.Orange, ptfs(n).X - 8, ptfs(n).Y - 8, 16, 16)
+                    End If
+                Next
+            Next
+        Next
+
+        ' The selected node and its segment to the next node.
+        If SelectedFeature > -1 And SelectedFeature < Features.Count And SelectSeg > -1 Then
+            Dim F As List(Of PointD) = Features(SelectedFeature)
+            If SelectSeg < F.Count Then
+                Dim node As PointF = ToScreen(F(SelectSeg))
+                If SelectSeg < F.Count - 1 Then g.DrawLine(Pen_Seg, node, ToScreen(F(SelectSeg + 1)))
+                g.DrawEllipse(Pen_Seg, node.X - 5, node.Y - 5, 10, 10)
+            End If
+        End If
+
+        If chkCenter.Checked Then
+            g.DrawLine(Pens.Black, CSng(PictureBox1.Width / 2), 0, CSng(PictureBox1.Width / 2), PictureBox1.Height)
+            g.DrawLine(Pens.Black, 0, CSng(PictureBox1.Height / 2), PictureBox1.Width, CSng(PictureBox1.Height / 2))
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Map to pixel, the inverse of the mouse handlers.
+    ''' </summary>
+    Private Function ToScreen(ByVal pt As PointD) As PointF
+        Dim min_x As Double = map_center.X - PictureBox1.Width * Scale_value / 2
+        Dim min_y As Double = map_center.Y - PictureBox1.Height * Scale_value / 2
+        Return New PointF(CSng((pt.X - min_x) / Scale_value), CSng(PictureBox1.Height - (pt.Y - min_y) / Scale_value))
+    End Function
+
+    ''' <summary>
+    ''' A polygon's rings, each closed by repeating its first point; a point or line feature is one
+    ''' part.
+    ''' </summary>
+    Private Function Parts(ByVal pts As List(Of PointD)) As List(Of List(Of PointD))
+        Dim result As New List(Of List(Of PointD))
+        If GeometryType <> 2 Then
+            result.Add(pts)
+            Return result
+        End If
+        Dim start As Integer = 0
+        For i As Integer = 1 To pts.Count - 1
+            If pts(i) = pts(start) And i > start Then
+                result.Add(pts.GetRange(start, i - start + 1))
+                start = i + 1
+            End If
+        Next
+        Return result
+    End Function
 
     Private Sub PictureBox1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles PictureBox1.Resize
         PictureBox1.Refresh()

@@ -11,7 +11,7 @@ Namespace My
         End Sub
 
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.WoodLot_app.Form1
+            Me.MainForm = Global.WoodLot_app.MainMenu
         End Sub
     End Class
 End Namespace

@@ -1,0 +1,4 @@
+Partial Class RESULTS
+    Private Sub InitializeComponent()
+    End Sub
+End Class

@@ -1,0 +1,14 @@
+#!/usr/bin/env bash
+# Installs what the project needs (Mono, Xvfb, shapelib), builds every part and runs all tests.
+set -euo pipefail
+cd "$(dirname "$0")"
+export DEBIAN_FRONTEND=noninteractive
+if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v shpcreate >/dev/null \
+   || ! command -v xdotool >/dev/null || ! ldconfig -p | grep -q libshp.so.2; then
+    apt-get update -qq
+    apt-get install -y -qq mono-complete xvfb xauth libshp2 shapelib xdotool >/dev/null
+fi
+dotnet build WoodLot.sln -nologo -v q
+runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3" -path '*net472/xunit.console.exe' | head -n 1)
+export MONO_IOMAP=all HOME="${TEST_HOME:-$(mktemp -d)}"
+xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests/WoodLot.Tests/bin/Debug/net48/WoodLot.Tests.dll -parallel none -noshadow
