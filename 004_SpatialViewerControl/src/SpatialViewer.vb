@@ -711,7 +711,7 @@ Public Class SpatialViewer
                 Dim sqlb As New SQLGeomBuilder.SQLGeomBuilder
                 ' Builds the feature as a polygon (2) whatever GeometryType is set to.
                 Dim SqlGeom As Microsoft.SqlServer.Types.SqlGeometry = sqlb.Array2SQLGeom(Features(SelectedFeature), 2)
-                SqlGeom.MakeValid()
+                SqlGeom = SqlGeom.MakeValid()
 
                 MsgBox("Feature valid test returns: " & SqlGeom.STIsValid().ToString)
             Catch

@@ -1,0 +1,67 @@
+Imports System.Reflection
+
+''' <summary>
+''' Drives the program's windows as a user would, without a test waiting on a modal dialog.
+''' </summary>
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+Module Ui
+    Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    Public Sub Click(ByVal control As Control)
+        GetType(Control).GetMethod("OnClick", Hidden).Invoke(control, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>
+    ''' Runs action; each modal window it opens is handed in turn to the next answer, which closes
+    ''' it. Returns the texts of the message boxes; a window with no answer left is cancelled.
+    ''' </summary>
+    Public Function Answer(ByVal action As Action, ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
+        Dim texts As New List(Of String)
+        Dim pending As New Queue(Of Action(Of Form))(answers)
+        Dim handled As New HashSet(Of Form)
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                    If f.Modal AndAlso f.Visible AndAlso handled.Add(f) Then
+                        Dim text = f.GetType.GetField("msgbox_text", Hidden)
+                        If text IsNot Nothing Then texts.Add(CStr(text.GetValue(f)))
+                        Try
+                            If pending.Count > 0 Then pending.Dequeue()(f) Else f.DialogResult = DialogResult.Cancel
+                        Catch ex As Exception
+                            texts.Add("answer failed: " & ex.ToString)
+                            f.DialogResult = DialogResult.Cancel
+                        End Try
+                    End If
+                Next
+            End Sub
+        timer.Start()
+        Try
+            action()
+        Finally
+            timer.Stop()
+        End Try
+        Return texts
+    End Function
+
+    Public ReadOnly OK As Action(Of Form) = Sub(f) f.DialogResult = DialogResult.OK
+
+    ''' <summary>
+    ''' Answers a file dialog with a path, typed into its file name box.
+    ''' </summary>
+    Public Function FileName(ByVal path As String) As Action(Of Form)
+        Return Sub(f)
+                   Dim dialog = f.GetType.GetField("owner", Hidden).GetValue(f)
+                   CType(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = path
+                   GetType(FileDialog).GetMethod("OnClickOpenSaveButton", Hidden).Invoke(dialog, {Nothing, EventArgs.Empty})
+               End Sub
+    End Function
+
+    ''' <summary>
+    ''' Answers a window of the program by running steps in it, then leaves it open for them to
+    ''' close.
+    ''' </summary>
+    Public Function InWindow(Of T As Form)(ByVal steps As Action(Of T)) As Action(Of Form)
+        Return Sub(f) steps(CType(f, T))
+    End Function
+End Module
