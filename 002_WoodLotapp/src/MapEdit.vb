@@ -33,6 +33,8 @@ Public Class MapEdit
         ' The viewer keeps its designer value of Nothing when no polygons exist yet.
         If Not Form1.polygons Is Nothing Then
             SpatialViewer1.SpatialData = Form1.polygons
+            SpatialViewer1.GeometryType = SHARED_DEFINTIONS.SA_Geom_Type.POLYGON
+            SpatialViewer1.AutoCenterMap()
         End If
     End Sub
 

@@ -23,6 +23,7 @@ Public Class RoadMapEdit
 
         SpatialViewer1.SpatialData = FTA_Road.features
         SpatialViewer1.GeometryType = 1
+        SpatialViewer1.AutoCenterMap()
     End Sub
 
     Private Sub btnLoadShape_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)

@@ -282,7 +282,7 @@ Public Class SpatialViewer
                 Dim ringEnd, s As Integer
                 s = 0
                 'skip the closing node of each ring.
-                For i As Integer = 0 To RingsPts.Count - 2
+                For i As Integer = 0 To RingsPts.Count - 1
                     If RingsPts(s) = RingsPts(i) And s <> i Then
                         If SelectSeg = i Then
                             SelectSeg += 1
@@ -303,7 +303,7 @@ Public Class SpatialViewer
                 ringEnd = 0
                 Dim ringFound As Boolean = False
                 For i As Integer = 0 To RingsPts.Count - 2
-                    If RingsPts(ringEnd) = RingsPts(i) And ringEnd <> i Then
+                    If RingsPts(s) = RingsPts(i) And s <> i Then
                         ringEnd = i
                         If SelectSeg >= s And SelectSeg <= ringEnd Then
                             ringFound = True
@@ -316,8 +316,8 @@ Public Class SpatialViewer
                 If Not ringFound Then ringEnd = RingsPts.Count - 1
 
 
-                ' For the first node of a ring, the angle wraps around and uses ringEnd as the
-                ' previous neighbour.
+                ' For the first node of a ring, the angle wraps around and uses the node before
+                ' the closing node ringEnd as the previous neighbour.
                 If SelectSeg = s Then
                     A = RingsPts(SelectSeg)
                     B = RingsPts(SelectSeg + 1)
@@ -325,7 +325,7 @@ Public Class SpatialViewer
                         txtNodeDist.Text = Math.Sqrt((A.X - B.X) ^ 2 + (A.Y - B.Y) ^ 2).ToString
                     Catch
                     End Try
-                    A = RingsPts(ringEnd)
+                    A = RingsPts(ringEnd - 1)
                     B = RingsPts(s)
                     c = RingsPts(s + 1)
                     Try

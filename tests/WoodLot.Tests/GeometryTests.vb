@@ -11,7 +11,7 @@ Public Class GeometryTests
 
     Private Shared Function Gml(ByVal coordinates As String) As XElement
         Dim text As New StringBuilder
-        WoodLot_app.My.MyProject.Forms.MainMenu.GeneratePolygonGML(Points(coordinates), "EPSG:26910", text)
+        Forms.MainMenu.GeneratePolygonGML(Points(coordinates), "EPSG:26910", text)
         Return XElement.Parse(text.ToString.Replace("gml:", ""))
     End Function
 

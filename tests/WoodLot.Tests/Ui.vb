@@ -7,6 +7,15 @@ Imports System.Reflection
 Module Ui
     Private Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
+    ''' <summary>
+    ''' The program's default form instances, as its own code reaches them.
+    ''' </summary>
+    Public ReadOnly Property Forms As WoodLot_app.My.MyProject.MyForms
+        Get
+            Return WoodLot_app.My.MyProject.Forms
+        End Get
+    End Property
+
     Public Sub Click(ByVal control As Control)
         GetType(Control).GetMethod("OnClick", Hidden).Invoke(control, {EventArgs.Empty})
     End Sub
