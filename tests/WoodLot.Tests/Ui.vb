@@ -17,17 +17,37 @@ Module Ui
     End Property
 
     Public Sub Click(ByVal control As Control)
-        GetType(Control).GetMethod("OnClick", Hidden).Invoke(control, {EventArgs.Empty})
+        Raise(control, "OnClick", EventArgs.Empty)
     End Sub
 
     ''' <summary>
-    ''' Runs action; each modal window it opens is handed in turn to the next answer, which closes
+    ''' Types a value into a grid cell through its editing control, as a user does; typing into
+    ''' the grid's new-row line commits it.
+    ''' </summary>
+    Public Sub Type(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As Integer, ByVal value As String)
+        grid.CurrentCell = grid.Rows(row).Cells(column)
+        grid.BeginEdit(True)
+        grid.EditingControl.Text = value
+        grid.NotifyCurrentCellDirty(True)
+        grid.EndEdit()
+    End Sub
+
+    ''' <summary>
+    ''' Raises one of a control's events through its On... method, as the user's action would.
+    ''' </summary>
+    Public Sub Raise(ByVal control As Control, ByVal method As String, ByVal args As EventArgs)
+        control.GetType.GetMethod(method, Hidden, Nothing, {args.GetType}, Nothing).Invoke(control, {args})
+    End Sub
+
+    ''' <summary>
+    ''' Runs action; each modal window it opens (those already open are left alone) is handed in turn to the next answer, which closes
     ''' it. Returns the texts of the message boxes; a window with no answer left is cancelled.
     ''' </summary>
     Public Function Answer(ByVal action As Action, ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
         Dim texts As New List(Of String)
+        Dim failure As Exception = Nothing
         Dim pending As New Queue(Of Action(Of Form))(answers)
-        Dim handled As New HashSet(Of Form)
+        Dim handled As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
@@ -38,7 +58,7 @@ Module Ui
                         Try
                             If pending.Count > 0 Then pending.Dequeue()(f) Else f.DialogResult = DialogResult.Cancel
                         Catch ex As Exception
-                            texts.Add("answer failed: " & ex.ToString)
+                            If failure Is Nothing Then failure = ex
                             f.DialogResult = DialogResult.Cancel
                         End Try
                     End If
@@ -50,6 +70,7 @@ Module Ui
         Finally
             timer.Stop()
         End Try
+        If failure IsNot Nothing Then Throw New Exception("answer failed", failure)
         Return texts
     End Function
 
