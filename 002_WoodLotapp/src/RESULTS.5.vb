@@ -316,7 +316,7 @@ Partial Public Class RESULTS
                     tnSU.Name = "SUs"
                     tnSU.Text = "SUs"
 
-                    Tree.Nodes(0).Nodes.Insert(1, tnSU) ' Add to the second position
+                    Tree.Nodes(0).Nodes.Insert(Math.Min(1, Tree.Nodes(0).Nodes.Count), tnSU) ' Add to the second position
                     Tree.EndUpdate()
                 End If
 
@@ -396,7 +396,7 @@ Partial Public Class RESULTS
             Dim tnFC As New TreeNode ' Add root node for FC polygons
             tnFC.Name = "FCs"
             tnFC.Text = "Forest Cover Polygons"
-            Tree.Nodes(0).Nodes.Insert(2, tnFC) ' Add to the third position
+            Tree.Nodes(0).Nodes.Insert(Math.Min(2, Tree.Nodes(0).Nodes.Count), tnFC) ' Add to the third position
             Tree.EndUpdate()
             FCcount = 0 ' global count of polygons
             For Each Commands As XElement In xel.Descendants("ForestCoverPolygon") 'Read the Xml file to get GeoCoords of each FC polygon

@@ -190,7 +190,7 @@ Partial Public Class RESULTS
             Dim newKey As New System.Windows.Forms.TreeNode
             newKey.Name = "SUs"
             newKey.Text = "SUs"
-            Tree.Nodes.Item(0).Nodes.Insert(1, newKey)
+            Tree.Nodes.Item(0).Nodes.Insert(Math.Min(1, Tree.Nodes.Item(0).Nodes.Count), newKey)
             Tree.EndUpdate()
             If Not SUpoly Is Nothing Then
                 For i = 0 To SUpoly.Count - 1
@@ -262,7 +262,7 @@ Partial Public Class RESULTS
             Dim newKey As New System.Windows.Forms.TreeNode
             newKey.Name = "FCs"
             newKey.Text = "Forest Cover Polygons"
-            Tree.Nodes.Item(0).Nodes.Insert(2, newKey)
+            Tree.Nodes.Item(0).Nodes.Insert(Math.Min(2, Tree.Nodes.Item(0).Nodes.Count), newKey)
             Tree.EndUpdate()
             ' With no FC polygons, this returns before the map extents are reset and before the
             ' picture is refreshed.
@@ -319,8 +319,8 @@ Partial Public Class RESULTS
         SelectedSU = -1                 'Global selected SU
         SelectedFeatureClass = -1       'Global selected spFeature
 
-        ' This flag is consumed by whichever TabPage Validating handler runs next. That handler
-        ' clears it and returns without copying the controls into the stored record.
+        ' While this handler runs, a TabPage Validating handler raised by its tab switches clears
+        ' the flag and returns without copying the controls into the stored record.
         TreeSelectEvent = True          'Used by the validating events when selecting tree
         If Tree.SelectedNode.Name = "Opening" Then
             TabControl1.SelectTab(1)
@@ -494,6 +494,8 @@ Partial Public Class RESULTS
 
             cmbSP_Species.Text = FClist(SelectedFC).LayerList(SelectedLayer).SpeciesList(SelectedSpecies).speciesCode
         End If
+        ' Cleared here, so the edits the user makes next are stored when the tab is left.
+        TreeSelectEvent = False
         PictureBox1.Refresh()
     End Sub
 
