@@ -50,6 +50,25 @@ Public Class RESULTSTests
         box.Text = value
     End Sub
 
+    ''' <summary>
+    ''' The user clicks a button outside the tab being edited.
+    ''' </summary>
+    Private Shared Sub Press(ByVal button As Button)
+        button.Focus()
+        Application.DoEvents()
+        Click(button)
+    End Sub
+
+    Private Shared Function Generate(ByVal f As RESULTS, Optional ByVal saveTo As String = Nothing) As String
+        Dim text As String = Nothing
+        Answer(Sub() Click(f.btnGenerate), InWindow(Of SubmissionPreview)(Sub(p)
+                                                                              text = p.txtSubmission.Text
+                                                                              If saveTo IsNot Nothing Then Answer(Sub() Click(p.btnSave), FileName(saveTo))
+                                                                              Click(p.btnClose)
+                                                                          End Sub))
+        Return text
+    End Function
+
     <Fact>
     Public Sub Load_buttons_fill_the_tree_in_any_order()
         InResults(Sub(f)
@@ -81,6 +100,77 @@ Public Class RESULTSTests
                       Assert.Equal("6", f.txtGrossArea.Text)
                       SelectNode(f, root.Nodes(1).Nodes(0))
                       Assert.Equal("2.5", f.txtNetArea.Text)
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Generate_writes_every_record_and_Open_Submission_restores_it()
+        Dim path = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N") & ".xml")
+        Dim first As String = Nothing
+        InResults(Sub(f)
+                      LoadSpatial(f.btnLoadOpen, Opening)
+                      LoadSpatial(f.btnLoadSU, West, East)
+                      LoadSpatial(f.btnLoadFC, West, East)
+                      f.cmbProjection.Text = "NAD83 BC Albers                    EPSG:42102"
+                      f.txtEmail.Text = "silv@example.com"
+                      f.cmbDistrict.Text = "DCK                Chilliwack Natural Resource District"
+                      f.txtOpeningID.Text = "1234567"
+                      Dim root = f.Tree.Nodes(0)
+                      SelectNode(f, root.Nodes(0))
+                      Edit(f.txtGrossArea, "6")
+                      For i As Integer = 0 To 1
+                          SelectNode(f, root.Nodes(1).Nodes(i))
+                          Edit(f.txtStandardUnitID, "SU" & i)
+                          Edit(f.txtNetArea, (3 + i).ToString)
+                      Next
+                      Dim fc = root.Nodes(2).Nodes(0)
+                      SelectNode(f, fc)
+                      Edit(f.txtFC_SUID, "SU0")
+                      Edit(f.cmbFC_StockingStatus, "MAT")
+                      Type(f.dgvNonMappable, 0, 0, "NM1")
+                      Type(f.dgvNonMappable, 0, 1, "NSR")
+                      Type(f.dgvNonMappable, 0, 2, "INVALID VALUE")
+                      Type(f.dgvNonMappable, 0, 3, "0.4")
+                      Press(f.btnAddLayer)
+                      Assert.Equal(4, f.TabControl1.SelectedIndex)
+                      Edit(f.txtLYR_rownClosure, "40")
+                      Type(f.grdLYR_Damage, 0, 0, "INVALID VALUE")
+                      Type(f.grdLYR_Damage, 0, 1, "10")
+                      Type(f.grdLYR_Damage, 0, 2, "0.2")
+                      Press(f.btnAddSpecies)
+                      Assert.Equal(5, f.TabControl1.SelectedIndex)
+                      Edit(f.cmbSP_Species, "FDC")
+                      Edit(f.txtSP_SpeciesPercent, "100")
+                      SelectNode(f, root.Nodes(2).Nodes(1))
+                      Assert.StartsWith("FDC  100", fc.Nodes(0).Nodes(0).Text)
+                      first = Generate(f, path)
+                  End Sub)
+
+        Dim doc = XDocument.Load(path)
+        Dim rst As XNamespace = "http://www.for.gov.bc.ca/schema/results"
+        Dim gml As XNamespace = "http://www.opengis.net/gml"
+        Dim values = Function(name As String) String.Join(",", doc.Descendants(rst + name).Select(Function(e) e.Value.Trim))
+        Assert.Equal("silv@example.com", first.Split({"mailto:"}, StringSplitOptions.None)(1).Split("<"c)(0))
+        Assert.Equal("1234567", values("openingID"))
+        Assert.Equal("6", values("openingGrossArea"))
+        Assert.Equal("SU0,SU1", values("standardsUnitID").Substring(0, 7))
+        Assert.Equal("3,4", values("netArea"))
+        Assert.Equal(2, doc.Descendants(rst + "ForestCoverPolygon").Count)
+        Assert.Equal("I", values("layerCode"))
+        Assert.Equal("40", values("crownClosure"))
+        Assert.Equal("FDC", values("speciesCode"))
+        Assert.Equal("100", values("speciesPercent"))
+        Assert.Equal("INV", values("damageAgentCode"))
+        Assert.Equal("10", values("incidencePercent"))
+        Assert.Equal("NM1", values("nmcId"))
+        Assert.Equal("0.4", values("nmcArea"))
+        Assert.Equal(1 + 2 + 2, doc.Descendants(gml + "Polygon").Count)
+
+        InResults(Sub(f)
+                      Answer(Sub() Click(f.btnOpenSub), FileName(path))
+                      Assert.Equal("silv@example.com", f.txtEmail.Text)
+                      Assert.Equal({1, 2, 2}, {f.Openpoly.Count, f.SUpoly.Count, f.FCpoly.Count})
+                      Assert.Equal(first, Generate(f))
                   End Sub)
     End Sub
 End Class

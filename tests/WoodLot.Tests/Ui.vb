@@ -40,8 +40,10 @@ Module Ui
     End Sub
 
     ''' <summary>
-    ''' Runs action; each modal window it opens (those already open are left alone) is handed in turn to the next answer, which closes
-    ''' it. Returns the texts of the message boxes; a window with no answer left is cancelled.
+    ''' Runs action; each modal window it opens (those already open are left alone) is handed
+    ''' in turn to the next answer, which closes it. A message box that comes while a window of
+    ''' the program is awaited, or with no answer left, is acknowledged with OK; any other window
+    ''' with no answer left is cancelled. Returns the texts of the message boxes.
     ''' </summary>
     Public Function Answer(ByVal action As Action, ByVal ParamArray answers() As Action(Of Form)) As List(Of String)
         Dim texts As New List(Of String)
@@ -56,7 +58,13 @@ Module Ui
                         Dim text = f.GetType.GetField("msgbox_text", Hidden)
                         If text IsNot Nothing Then texts.Add(CStr(text.GetValue(f)))
                         Try
-                            If pending.Count > 0 Then pending.Dequeue()(f) Else f.DialogResult = DialogResult.Cancel
+                            If text IsNot Nothing AndAlso (pending.Count = 0 OrElse WindowAnswers.Contains(pending.Peek)) Then
+                                f.DialogResult = DialogResult.OK
+                            ElseIf pending.Count > 0 Then
+                                pending.Dequeue()(f)
+                            Else
+                                f.DialogResult = DialogResult.Cancel
+                            End If
                         Catch ex As Exception
                             If failure Is Nothing Then failure = ex
                             f.DialogResult = DialogResult.Cancel
@@ -92,6 +100,10 @@ Module Ui
     ''' close.
     ''' </summary>
     Public Function InWindow(Of T As Form)(ByVal steps As Action(Of T)) As Action(Of Form)
-        Return Sub(f) steps(CType(f, T))
+        Dim answer As Action(Of Form) = Sub(f) steps(CType(f, T))
+        WindowAnswers.Add(answer)
+        Return answer
     End Function
+
+    Private ReadOnly WindowAnswers As New HashSet(Of Action(Of Form))
 End Module
