@@ -173,4 +173,77 @@ Public Class RESULTSTests
                       Assert.Equal(first, Generate(f))
                   End Sub)
     End Sub
+
+    <Fact>
+    Public Sub Selecting_a_node_highlights_its_polygon()
+        InResults(Sub(f)
+                      LoadSpatial(f.btnLoadSU, West, East)
+                      SelectNode(f, f.Tree.Nodes(0).Nodes("SUs").Nodes(1))
+                      Using bmp As New Bitmap(f.PictureBox1.Width, f.PictureBox1.Height)
+                          f.PictureBox1.DrawToBitmap(bmp, New Rectangle(Point.Empty, bmp.Size))
+                          Dim highlighted = From x In Enumerable.Range(0, bmp.Width) From y In Enumerable.Range(0, bmp.Height)
+                                            Where bmp.GetPixel(x, y).ToArgb = Color.Turquoise.ToArgb Select x
+                          Assert.NotEmpty(highlighted)
+                          Assert.True(highlighted.Min > bmp.Width \ 2 - 5)
+                      End Using
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Layers_and_species_are_added_and_deleted_from_the_tree()
+        InResults(Sub(f)
+                      LoadSpatial(f.btnLoadFC, Opening)
+                      Dim fc = f.Tree.Nodes(0).Nodes("FCs").Nodes(0)
+                      SelectNode(f, fc)
+                      Press(f.btn8layers)
+                      Assert.Equal(8, fc.Nodes.Count)
+                      SelectNode(f, fc.Nodes(2))
+                      Press(f.btnAddSpecies)
+                      Assert.Equal("Species", fc.Nodes(2).Nodes(0).Name)
+                      Edit(f.cmbSP_Species, "PLI")
+                      SelectNode(f, fc.Nodes(2).Nodes(0))
+                      Answer(Sub() Raise(f.Tree, "OnKeyDown", New KeyEventArgs(Keys.Delete)), Sub(m) m.DialogResult = DialogResult.Cancel)
+                      Assert.Single(fc.Nodes(2).Nodes)
+                      Assert.Contains("Species PLI", Assert.Single(Answer(Sub() Raise(f.Tree, "OnKeyDown", New KeyEventArgs(Keys.Delete)), OK)))
+                      Assert.Empty(fc.Nodes(2).Nodes)
+                      SelectNode(f, fc.Nodes(0))
+                      Answer(Sub() Raise(f.Tree, "OnKeyDown", New KeyEventArgs(Keys.Delete)), OK)
+                      Assert.Equal(7, fc.Nodes.Count)
+                      f.cmbProjection.Text = "NAD83 BC Albers                    EPSG:42102"
+                      Dim layers = XDocument.Parse(Generate(f)).Descendants(XName.Get("layerCode", "http://www.for.gov.bc.ca/schema/results"))
+                      Assert.Equal({"1S", "2", "2S", "3", "3S", "4", "4S"}, layers.Select(Function(e) e.Value))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub An_opening_without_spatial_is_written_without_extent()
+        InResults(Sub(f)
+                      Click(f.btnOpeningNoSpatial)
+                      SelectNode(f, f.Tree.Nodes(0).Nodes("Opening"))
+                      Edit(f.txtGrossArea, "4")
+                      f.btnGenerate.Focus()
+                      Dim doc = XDocument.Parse(Generate(f))
+                      Dim definition = doc.Descendants(XName.Get("OpeningDefinition", "http://www.for.gov.bc.ca/schema/results")).Single
+                      Assert.Empty(definition.Elements(XName.Get("extentOf", "http://www.for.gov.bc.ca/schema/results")))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Leaving_a_field_checks_it_and_the_header_is_kept_as_preferences()
+        InResults(Sub(f)
+                      Dim check = Function(box As TextBox, value As String) As Color
+                                      box.Text = value
+                                      Answer(Sub() Raise(box, "OnLeave", EventArgs.Empty), OK)
+                                      Return box.ForeColor
+                                  End Function
+                      Assert.Equal({Color.Red, Color.Black}, {check(f.txtEmail, "nobody"), check(f.txtEmail, "a@b.ca")})
+                      Assert.Equal({Color.Red, Color.Black}, {check(f.txtPhone, "phone"), check(f.txtPhone, "2505550100")})
+                      Assert.Equal({Color.Red, Color.Black}, {check(f.txtClient, "1234"), check(f.txtClient, "12345678")})
+                      Assert.Equal({Color.Red, Color.Black}, {check(f.txtClientLoc, "001"), check(f.txtClientLoc, "01")})
+                      f.txtClientContact.Text = "Pat Forester"
+                  End Sub)
+        Assert.Equal("Pat Forester", WoodLot_app.My.MySettings.Default.RsltClientContact)
+        WoodLot_app.My.MySettings.Default.RsltClientContact = "Sam"
+        InResults(Sub(f) Assert.Equal("Sam", f.txtClientContact.Text))
+    End Sub
 End Class
