@@ -4,15 +4,6 @@ Imports WoodLot_app
 Imports Settings = WoodLot_app.My.MySettings
 
 Public Class FTA_RoadTests
-    ''' <summary>
-    ''' Opens FTA_Road from the main menu's "Resource Road" button, runs steps in it, then closes it.
-    ''' </summary>
-    Private Shared Sub InRoad(ByVal steps As Action(Of FTA_Road))
-        Answer(Sub() Click(Forms.MainMenu.btnFTA_Road), InWindow(Of FTA_Road)(Sub(f)
-                                                                                  steps(f)
-                                                                                  f.Close()
-                                                                              End Sub))
-    End Sub
 
     ''' <summary>
     ''' Two roads in UTM 10N, the first in two pieces that meet end to end, read and stitched in
@@ -28,19 +19,9 @@ Public Class FTA_RoadTests
                                                                End Sub))
     End Sub
 
-    Private Shared Function Generate(ByVal f As FTA_Road, Optional ByVal saveTo As String = Nothing) As String
-        Dim text As String = Nothing
-        Answer(Sub() Click(f.btnGenerate), InWindow(Of SubmissionPreview)(Sub(p)
-                                                                              text = p.txtSubmission.Text
-                                                                              If saveTo IsNot Nothing Then Answer(Sub() Click(p.btnSave), FileName(saveTo))
-                                                                              Click(p.btnClose)
-                                                                          End Sub))
-        Return text
-    End Function
-
     <Fact>
     Public Sub Add_Edit_Spatial_reads_and_stitches_the_roads()
-        InRoad(Sub(f)
+        Opened(Of FTA_Road)(Forms.MainMenu.btnFTA_Road, Sub(f)
                    LoadRoads(f)
                    Assert.Equal(2, f.features.Count)
                    Assert.Equal(3, f.features(0).Count)
@@ -53,7 +34,7 @@ Public Class FTA_RoadTests
     Public Sub Generate_Save_and_Open_Submission_go_round_trip_and_RoadMapEdit_shows_the_roads()
         Dim path = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N") & ".xml")
         Dim first As String = Nothing
-        InRoad(Sub(f)
+        Opened(Of FTA_Road)(Forms.MainMenu.btnFTA_Road, Sub(f)
                    LoadRoads(f)
                    f.cmbProjection.Text = "NAD83 / UTM zone 10N               EPSG:26910"
                    f.txtEmail.Text = "roads@example.com"
@@ -66,7 +47,7 @@ Public Class FTA_RoadTests
                        Type(f.DataGridView1, r, 1, "S" & r)
                        Type(f.DataGridView1, r, 2, "N    New")
                    Next
-                   first = Generate(f, path)
+                   first = Preview(f.btnGenerate, path)
                End Sub)
         Dim doc = XDocument.Load(path)
         Dim gml As XNamespace = "http://www.opengis.net/gml"
@@ -75,14 +56,14 @@ Public Class FTA_RoadTests
         Assert.Equal("EPSG:26910", doc.Descendants(gml + "LineString").First.@srsName)
         Assert.Contains("500200,5450100", doc.Descendants(gml + "coordinates").First.Value)
 
-        InRoad(Sub(f)
+        Opened(Of FTA_Road)(Forms.MainMenu.btnFTA_Road, Sub(f)
                    Answer(Sub() Click(f.btnOpenSub), FileName(path))
                    Assert.Equal("roads@example.com", f.txtEmail.Text)
                    Assert.Equal(2, f.features.Count)
                    Assert.Equal("Road 1", f.DataGridView1.Rows(1).Cells(0).Value)
                    Assert.Equal("N    New", f.DataGridView1.Rows(1).Cells(2).Value)
                    f.cmbAppPurpose.Text = "N       New"
-                   Assert.Equal(first, Generate(f))
+                   Assert.Equal(first, Preview(f.btnGenerate))
 
                    Answer(Sub() Click(f.btnZoom), InWindow(Of RoadMapEdit)(Sub(m)
                                                                               Assert.Equal(2, m.SpatialViewer1.SpatialData.Count)
@@ -94,30 +75,25 @@ Public Class FTA_RoadTests
 
     <Fact>
     Public Sub Leaving_a_field_checks_it()
-        InRoad(Sub(f)
-                   Dim check = Function(box As TextBox, value As String) As Color
-                                   box.Text = value
-                                   Answer(Sub() Raise(box, "OnLeave", EventArgs.Empty), OK)
-                                   Return box.ForeColor
-                               End Function
-                   Assert.Equal({Color.Red, Color.Black}, {check(f.txtEmail, "a b@c"), check(f.txtEmail, "a@b.ca")})
-                   Assert.Equal({Color.Red, Color.Black}, {check(f.txtPhone, "25055501000"), check(f.txtPhone, "2505550100")})
-                   Assert.Equal({Color.Red, Color.Black}, {check(f.txtClient, "123"), check(f.txtClient, "12345678")})
-                   Assert.Equal({Color.Red, Color.Black}, {check(f.txtClientLoc, "ABC"), check(f.txtClientLoc, "AB")})
+        Opened(Of FTA_Road)(Forms.MainMenu.btnFTA_Road, Sub(f)
+                   Assert.Equal({Color.Red, Color.Black}, {Leaving(f.txtEmail, "a b@c"), Leaving(f.txtEmail, "a@b.ca")})
+                   Assert.Equal({Color.Red, Color.Black}, {Leaving(f.txtPhone, "25055501000"), Leaving(f.txtPhone, "2505550100")})
+                   Assert.Equal({Color.Red, Color.Black}, {Leaving(f.txtClient, "123"), Leaving(f.txtClient, "12345678")})
+                   Assert.Equal({Color.Red, Color.Black}, {Leaving(f.txtClientLoc, "ABC"), Leaving(f.txtClientLoc, "AB")})
                End Sub)
     End Sub
 
     <Fact>
     Public Sub Header_values_are_kept_as_preferences()
-        InRoad(Sub(f) f.txtForestFileID.Text = "R999")
+        Opened(Of FTA_Road)(Forms.MainMenu.btnFTA_Road, Sub(f) f.txtForestFileID.Text = "R999")
         Assert.Equal("R999", Settings.Default.RoadForestFileID)
         Settings.Default.RoadForestFileID = "R111"
-        InRoad(Sub(f) Assert.Equal("R111", f.txtForestFileID.Text))
+        Opened(Of FTA_Road)(Forms.MainMenu.btnFTA_Road, Sub(f) Assert.Equal("R111", f.txtForestFileID.Text))
     End Sub
 
     <Fact>
     Public Sub The_map_pans_and_zooms()
-        InRoad(Sub(f)
+        Opened(Of FTA_Road)(Forms.MainMenu.btnFTA_Road, Sub(f)
                    LoadRoads(f)
                    Dim width = f.map_width
                    Dim box = f.PictureBox1

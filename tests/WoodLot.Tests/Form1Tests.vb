@@ -7,16 +7,6 @@ Public Class Form1Tests
     Private Const BlockWithHole As String = "1200000 470000 1200100 470000 1200100 470100 1200000 470100 1200000 470000 + 1200020 470020 1200040 470020 1200040 470040 1200020 470040 1200020 470020"
     Private Const PlainBlock As String = "1200200 470000 1200300 470000 1200300 470100 1200200 470000"
 
-    ''' <summary>
-    ''' Opens Form1 from the main menu's "FTA CP" button, runs steps in it, then closes it.
-    ''' </summary>
-    Friend Shared Sub InForm1(ByVal steps As Action(Of Form1))
-        Answer(Sub() Click(Forms.MainMenu.btnFTA_CP), InWindow(Of Form1)(Sub(f)
-                                                                            steps(f)
-                                                                            f.Close()
-                                                                        End Sub))
-    End Sub
-
     Private Shared Sub LoadBlocks(ByVal f As Form1)
         Dim file = MakeShapeFile("polygon", {BlockWithHole, PlainBlock}, {"1 1", "2 2"})
         Answer(Sub() Click(f.btnZoom), InWindow(Of MapEdit)(Sub(m)
@@ -25,16 +15,6 @@ Public Class Form1Tests
                                                                Click(m.btnReturn)
                                                            End Sub))
     End Sub
-
-    Private Shared Function Generate(ByVal f As Form1, Optional ByVal saveTo As String = Nothing) As String
-        Dim text As String = Nothing
-        Answer(Sub() Click(f.btnGenerate), InWindow(Of SubmissionPreview)(Sub(p)
-                                                                              text = p.txtSubmission.Text
-                                                                              If saveTo IsNot Nothing Then Answer(Sub() Click(p.btnSave), FileName(saveTo))
-                                                                              Click(p.btnClose)
-                                                                          End Sub))
-        Return text
-    End Function
 
     Private Shared Sub FillHeader(ByVal f As Form1)
         f.cmbProjection.Text = "NAD83 BC Albers                    EPSG:42102"
@@ -56,7 +36,7 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub Add_Edit_Spatial_reads_the_blocks_into_the_map_and_grid()
-        InForm1(Sub(f)
+        Opened(Of Form1)(Forms.MainMenu.btnFTA_CP, Sub(f)
                     LoadBlocks(f)
                     Assert.Equal(2, f.polygons.Count)
                     Assert.Equal(2, f.DataGridView1.Rows.Count)
@@ -85,10 +65,10 @@ Public Class Form1Tests
     Public Sub Generate_Save_and_Open_Submission_go_round_trip()
         Dim path = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N") & ".xml")
         Dim first As String = Nothing
-        InForm1(Sub(f)
+        Opened(Of Form1)(Forms.MainMenu.btnFTA_CP, Sub(f)
                     LoadBlocks(f)
                     FillHeader(f)
-                    first = Generate(f, path)
+                    first = Preview(f.btnGenerate, path)
                 End Sub)
         Dim doc = XDocument.Load(path)
         Assert.Equal(first.Replace(vbCr, ""), IO.File.ReadAllText(path).Replace(vbCr, ""))
@@ -99,7 +79,7 @@ Public Class Form1Tests
         Assert.Equal("EPSG:42102", doc.Descendants(gml + "Polygon").First.@srsName)
         Assert.Equal("DCK", doc.Descendants(fta + "districtCode").Single.Value)
 
-        InForm1(Sub(f)
+        Opened(Of Form1)(Forms.MainMenu.btnFTA_CP, Sub(f)
                     f.txtEmail.Text = ""
                     f.DataGridView1.Rows.Clear()
                     Answer(Sub() Click(f.btnOpenSub), FileName(path))
@@ -109,15 +89,15 @@ Public Class Form1Tests
                     Assert.Equal(10, f.polygons(0).Count)
                     Assert.Equal("B1", f.DataGridView1.Rows(1).Cells(0).Value)
                     Assert.Contains("EPSG:42102", f.cmbProjection.Text)
-                    Assert.Equal(first, Generate(f))
+                    Assert.Equal(first, Preview(f.btnGenerate))
                     f.txtLocation.Text = "Elsewhere"
-                    Assert.Contains("<fta:location>Elsewhere</fta:location>", Generate(f))
+                    Assert.Contains("<fta:location>Elsewhere</fta:location>", Preview(f.btnGenerate))
                 End Sub)
     End Sub
 
     <Fact>
     Public Sub A_missing_required_field_stops_Generate_with_its_message()
-        InForm1(Sub(f)
+        Opened(Of Form1)(Forms.MainMenu.btnFTA_CP, Sub(f)
                     LoadBlocks(f)
                     FillHeader(f)
                     f.txtCPID.Text = ""
@@ -130,22 +110,17 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub Leaving_a_field_checks_it()
-        InForm1(Sub(f)
-                    Dim check = Function(box As TextBox, value As String) As Color
-                                    box.Text = value
-                                    Answer(Sub() Raise(box, "OnLeave", EventArgs.Empty), OK)
-                                    Return box.ForeColor
-                                End Function
-                    Assert.Equal(Color.Red, check(f.txtEmail, "no at sign"))
-                    Assert.Equal(Color.Black, check(f.txtEmail, "a@b.ca"))
-                    Assert.Equal(Color.Red, check(f.txtPhone, "250555"))
-                    Assert.Equal(Color.Black, check(f.txtPhone, "2505550100"))
-                    Assert.Equal(Color.Red, check(f.txtClient, "1234567x"))
-                    Assert.Equal(Color.Black, check(f.txtClient, "12345678"))
-                    Assert.Equal(Color.Red, check(f.txtClientLoc, "123"))
-                    Assert.Equal(Color.Black, check(f.txtClientLoc, "12"))
-                    Assert.Equal(Color.Red, check(f.txtForestFileID, "12"))
-                    Assert.Equal(Color.Black, check(f.txtForestFileID, "12345"))
+        Opened(Of Form1)(Forms.MainMenu.btnFTA_CP, Sub(f)
+                    Assert.Equal(Color.Red, Leaving(f.txtEmail, "no at sign"))
+                    Assert.Equal(Color.Black, Leaving(f.txtEmail, "a@b.ca"))
+                    Assert.Equal(Color.Red, Leaving(f.txtPhone, "250555"))
+                    Assert.Equal(Color.Black, Leaving(f.txtPhone, "2505550100"))
+                    Assert.Equal(Color.Red, Leaving(f.txtClient, "1234567x"))
+                    Assert.Equal(Color.Black, Leaving(f.txtClient, "12345678"))
+                    Assert.Equal(Color.Red, Leaving(f.txtClientLoc, "123"))
+                    Assert.Equal(Color.Black, Leaving(f.txtClientLoc, "12"))
+                    Assert.Equal(Color.Red, Leaving(f.txtForestFileID, "12"))
+                    Assert.Equal(Color.Black, Leaving(f.txtForestFileID, "12345"))
                     f.txtCPID.Text = ""
                     Assert.Single(Answer(Sub() Raise(f.txtCPID, "OnLeave", EventArgs.Empty), OK))
                     Assert.Equal(Color.Red, f.txtCPID.BackColor)
@@ -154,15 +129,15 @@ Public Class Form1Tests
 
     <Fact>
     Public Sub Header_values_are_kept_as_preferences()
-        InForm1(Sub(f) f.txtLocation.Text = "Upper Creek")
+        Opened(Of Form1)(Forms.MainMenu.btnFTA_CP, Sub(f) f.txtLocation.Text = "Upper Creek")
         Assert.Equal("Upper Creek", Settings.Default.Location)
         Settings.Default.Location = "Lower Creek"
-        InForm1(Sub(f) Assert.Equal("Lower Creek", f.txtLocation.Text))
+        Opened(Of Form1)(Forms.MainMenu.btnFTA_CP, Sub(f) Assert.Equal("Lower Creek", f.txtLocation.Text))
     End Sub
 
     <Fact>
     Public Sub The_map_pans_and_zooms()
-        InForm1(Sub(f)
+        Opened(Of Form1)(Forms.MainMenu.btnFTA_CP, Sub(f)
                     LoadBlocks(f)
                     Dim width = f.map_width
                     Dim box = f.PictureBox1

@@ -8,17 +8,6 @@ Public Class RESULTSTests
     Private Const East As String = "1200150 470000 1200300 470000 1200300 470200 1200150 470200 1200150 470000"
 
     ''' <summary>
-    ''' Opens RESULTS from the main menu's "RESULTS Spatial Submission" button, runs steps in it,
-    ''' then closes it.
-    ''' </summary>
-    Private Shared Sub InResults(ByVal steps As Action(Of RESULTS))
-        Answer(Sub() Click(Forms.MainMenu.btnRsltOpn), InWindow(Of RESULTS)(Sub(f)
-                                                                               steps(f)
-                                                                               f.Close()
-                                                                           End Sub))
-    End Sub
-
-    ''' <summary>
     ''' A load button: ResultMapEdit opens, "Add Shape File" reads the polygons, "Return To
     ''' Attributes" brings them back.
     ''' </summary>
@@ -59,19 +48,9 @@ Public Class RESULTSTests
         Click(button)
     End Sub
 
-    Private Shared Function Generate(ByVal f As RESULTS, Optional ByVal saveTo As String = Nothing) As String
-        Dim text As String = Nothing
-        Answer(Sub() Click(f.btnGenerate), InWindow(Of SubmissionPreview)(Sub(p)
-                                                                              text = p.txtSubmission.Text
-                                                                              If saveTo IsNot Nothing Then Answer(Sub() Click(p.btnSave), FileName(saveTo))
-                                                                              Click(p.btnClose)
-                                                                          End Sub))
-        Return text
-    End Function
-
     <Fact>
     Public Sub Load_buttons_fill_the_tree_in_any_order()
-        InResults(Sub(f)
+        Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
                       LoadSpatial(f.btnLoadSU, West, East)
                       LoadSpatial(f.btnLoadFC, West, East)
                       LoadSpatial(f.btnLoadOpen, Opening)
@@ -82,7 +61,7 @@ Public Class RESULTSTests
 
     <Fact>
     Public Sub Attributes_typed_in_a_tab_are_kept_when_moving_to_another_node()
-        InResults(Sub(f)
+        Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
                       LoadSpatial(f.btnLoadOpen, Opening)
                       LoadSpatial(f.btnLoadSU, West, East)
                       Dim root = f.Tree.Nodes(0)
@@ -107,7 +86,7 @@ Public Class RESULTSTests
     Public Sub Generate_writes_every_record_and_Open_Submission_restores_it()
         Dim path = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N") & ".xml")
         Dim first As String = Nothing
-        InResults(Sub(f)
+        Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
                       LoadSpatial(f.btnLoadOpen, Opening)
                       LoadSpatial(f.btnLoadSU, West, East)
                       LoadSpatial(f.btnLoadFC, West, East)
@@ -143,7 +122,7 @@ Public Class RESULTSTests
                       Edit(f.txtSP_SpeciesPercent, "100")
                       SelectNode(f, root.Nodes(2).Nodes(1))
                       Assert.StartsWith("FDC  100", fc.Nodes(0).Nodes(0).Text)
-                      first = Generate(f, path)
+                      first = Preview(f.btnGenerate, path)
                   End Sub)
 
         Dim doc = XDocument.Load(path)
@@ -166,17 +145,17 @@ Public Class RESULTSTests
         Assert.Equal("0.4", values("nmcArea"))
         Assert.Equal(1 + 2 + 2, doc.Descendants(gml + "Polygon").Count)
 
-        InResults(Sub(f)
+        Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
                       Answer(Sub() Click(f.btnOpenSub), FileName(path))
                       Assert.Equal("silv@example.com", f.txtEmail.Text)
                       Assert.Equal({1, 2, 2}, {f.Openpoly.Count, f.SUpoly.Count, f.FCpoly.Count})
-                      Assert.Equal(first, Generate(f))
+                      Assert.Equal(first, Preview(f.btnGenerate))
                   End Sub)
     End Sub
 
     <Fact>
     Public Sub Selecting_a_node_highlights_its_polygon()
-        InResults(Sub(f)
+        Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
                       LoadSpatial(f.btnLoadSU, West, East)
                       SelectNode(f, f.Tree.Nodes(0).Nodes("SUs").Nodes(1))
                       Using bmp As New Bitmap(f.PictureBox1.Width, f.PictureBox1.Height)
@@ -191,7 +170,7 @@ Public Class RESULTSTests
 
     <Fact>
     Public Sub Layers_and_species_are_added_and_deleted_from_the_tree()
-        InResults(Sub(f)
+        Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
                       LoadSpatial(f.btnLoadFC, Opening)
                       Dim fc = f.Tree.Nodes(0).Nodes("FCs").Nodes(0)
                       SelectNode(f, fc)
@@ -210,19 +189,19 @@ Public Class RESULTSTests
                       Answer(Sub() Raise(f.Tree, "OnKeyDown", New KeyEventArgs(Keys.Delete)), OK)
                       Assert.Equal(7, fc.Nodes.Count)
                       f.cmbProjection.Text = "NAD83 BC Albers                    EPSG:42102"
-                      Dim layers = XDocument.Parse(Generate(f)).Descendants(XName.Get("layerCode", "http://www.for.gov.bc.ca/schema/results"))
+                      Dim layers = XDocument.Parse(Preview(f.btnGenerate)).Descendants(XName.Get("layerCode", "http://www.for.gov.bc.ca/schema/results"))
                       Assert.Equal({"1S", "2", "2S", "3", "3S", "4", "4S"}, layers.Select(Function(e) e.Value))
                   End Sub)
     End Sub
 
     <Fact>
     Public Sub An_opening_without_spatial_is_written_without_extent()
-        InResults(Sub(f)
+        Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
                       Click(f.btnOpeningNoSpatial)
                       SelectNode(f, f.Tree.Nodes(0).Nodes("Opening"))
                       Edit(f.txtGrossArea, "4")
                       f.btnGenerate.Focus()
-                      Dim doc = XDocument.Parse(Generate(f))
+                      Dim doc = XDocument.Parse(Preview(f.btnGenerate))
                       Dim definition = doc.Descendants(XName.Get("OpeningDefinition", "http://www.for.gov.bc.ca/schema/results")).Single
                       Assert.Empty(definition.Elements(XName.Get("extentOf", "http://www.for.gov.bc.ca/schema/results")))
                   End Sub)
@@ -230,20 +209,15 @@ Public Class RESULTSTests
 
     <Fact>
     Public Sub Leaving_a_field_checks_it_and_the_header_is_kept_as_preferences()
-        InResults(Sub(f)
-                      Dim check = Function(box As TextBox, value As String) As Color
-                                      box.Text = value
-                                      Answer(Sub() Raise(box, "OnLeave", EventArgs.Empty), OK)
-                                      Return box.ForeColor
-                                  End Function
-                      Assert.Equal({Color.Red, Color.Black}, {check(f.txtEmail, "nobody"), check(f.txtEmail, "a@b.ca")})
-                      Assert.Equal({Color.Red, Color.Black}, {check(f.txtPhone, "phone"), check(f.txtPhone, "2505550100")})
-                      Assert.Equal({Color.Red, Color.Black}, {check(f.txtClient, "1234"), check(f.txtClient, "12345678")})
-                      Assert.Equal({Color.Red, Color.Black}, {check(f.txtClientLoc, "001"), check(f.txtClientLoc, "01")})
+        Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
+                      Assert.Equal({Color.Red, Color.Black}, {Leaving(f.txtEmail, "nobody"), Leaving(f.txtEmail, "a@b.ca")})
+                      Assert.Equal({Color.Red, Color.Black}, {Leaving(f.txtPhone, "phone"), Leaving(f.txtPhone, "2505550100")})
+                      Assert.Equal({Color.Red, Color.Black}, {Leaving(f.txtClient, "1234"), Leaving(f.txtClient, "12345678")})
+                      Assert.Equal({Color.Red, Color.Black}, {Leaving(f.txtClientLoc, "001"), Leaving(f.txtClientLoc, "01")})
                       f.txtClientContact.Text = "Pat Forester"
                   End Sub)
         Assert.Equal("Pat Forester", WoodLot_app.My.MySettings.Default.RsltClientContact)
         WoodLot_app.My.MySettings.Default.RsltClientContact = "Sam"
-        InResults(Sub(f) Assert.Equal("Sam", f.txtClientContact.Text))
+        Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f) Assert.Equal("Sam", f.txtClientContact.Text))
     End Sub
 End Class

@@ -106,4 +106,37 @@ Module Ui
     End Function
 
     Private ReadOnly WindowAnswers As New HashSet(Of Action(Of Form))
+
+    ''' <summary>
+    ''' Opens a window of the program with a button, runs steps in it, then closes it.
+    ''' </summary>
+    Public Sub Opened(Of T As Form)(ByVal button As Button, ByVal steps As Action(Of T))
+        Answer(Sub() Click(button), InWindow(Of T)(Sub(f)
+                                                      steps(f)
+                                                      f.Close()
+                                                  End Sub))
+    End Sub
+
+    ''' <summary>
+    ''' Clicks a Generate button and returns the text the submission preview shows, saved first
+    ''' through the preview's Save button when saveTo is given.
+    ''' </summary>
+    Public Function Preview(ByVal generate As Button, Optional ByVal saveTo As String = Nothing) As String
+        Dim text As String = Nothing
+        Answer(Sub() Click(generate), InWindow(Of WoodLot_app.SubmissionPreview)(Sub(p)
+                                                                                   text = p.txtSubmission.Text
+                                                                                   If saveTo IsNot Nothing Then Answer(Sub() Click(p.btnSave), FileName(saveTo))
+                                                                                   Click(p.btnClose)
+                                                                               End Sub))
+        Return text
+    End Function
+
+    ''' <summary>
+    ''' Leaves a text box holding value, as the user does, and returns the colour its check gives.
+    ''' </summary>
+    Public Function Leaving(ByVal box As TextBox, ByVal value As String) As Color
+        box.Text = value
+        Answer(Sub() Raise(box, "OnLeave", EventArgs.Empty), OK)
+        Return box.ForeColor
+    End Function
 End Module
