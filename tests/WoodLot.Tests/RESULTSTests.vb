@@ -27,15 +27,13 @@ Public Class RESULTSTests
     ''' The user clicks a tree node: focus leaves the tab being edited, then the node is selected.
     ''' </summary>
     Private Shared Sub SelectNode(ByVal f As RESULTS, ByVal node As TreeNode)
-        f.Tree.Focus()
-        Application.DoEvents()
+        MoveFocus(f.Tree)
         f.Tree.SelectedNode = node
         Application.DoEvents()
     End Sub
 
     Private Shared Sub Edit(ByVal box As Control, ByVal value As String)
-        box.Focus()
-        Application.DoEvents()
+        MoveFocus(box)
         box.Text = value
     End Sub
 
@@ -43,8 +41,7 @@ Public Class RESULTSTests
     ''' The user clicks a button outside the tab being edited.
     ''' </summary>
     Private Shared Sub Press(ByVal button As Button)
-        button.Focus()
-        Application.DoEvents()
+        MoveFocus(button)
         Click(button)
     End Sub
 
@@ -200,7 +197,7 @@ Public Class RESULTSTests
                       Click(f.btnOpeningNoSpatial)
                       SelectNode(f, f.Tree.Nodes(0).Nodes("Opening"))
                       Edit(f.txtGrossArea, "4")
-                      f.btnGenerate.Focus()
+                      MoveFocus(f.btnGenerate)
                       Dim doc = XDocument.Parse(Preview(f.btnGenerate))
                       Dim definition = doc.Descendants(XName.Get("OpeningDefinition", "http://www.for.gov.bc.ca/schema/results")).Single
                       Assert.Empty(definition.Elements(XName.Get("extentOf", "http://www.for.gov.bc.ca/schema/results")))

@@ -25,11 +25,23 @@ Module Ui
     ''' the grid's new-row line commits it.
     ''' </summary>
     Public Sub Type(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As Integer, ByVal value As String)
+        MoveFocus(grid)
         grid.CurrentCell = grid.Rows(row).Cells(column)
         grid.BeginEdit(True)
         grid.EditingControl.Text = value
         grid.NotifyCurrentCellDirty(True)
         grid.EndEdit()
+    End Sub
+
+    ''' <summary>
+    ''' Moves the focus as a click would; the checks that run on leaving the old control are
+    ''' answered with OK.
+    ''' </summary>
+    Public Sub MoveFocus(ByVal control As Control)
+        Answer(Sub()
+                   control.Focus()
+                   Application.DoEvents()
+               End Sub)
     End Sub
 
     ''' <summary>
