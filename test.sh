@@ -4,9 +4,9 @@ set -euo pipefail
 cd "$(dirname "$0")"
 export DEBIAN_FRONTEND=noninteractive
 if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v shpcreate >/dev/null \
-   || ! command -v xdotool >/dev/null || ! ldconfig -p | grep -q libshp.so.2; then
+   || ! ldconfig -p | grep libshp.so.2 >/dev/null; then
     apt-get update -qq
-    apt-get install -y -qq mono-complete xvfb xauth libshp2 shapelib xdotool >/dev/null
+    apt-get install -y -qq mono-complete xvfb xauth libshp2 shapelib >/dev/null
 fi
 dotnet build WoodLot.sln -nologo -v q
 runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3" -path '*net472/xunit.console.exe' | head -n 1)
