@@ -167,7 +167,7 @@ Partial Public Class RESULTS
             tnOpening.Text = "Opening"
             tnOpening.BackColor = Color.CornflowerBlue
             ' The top-level children are kept in the order Opening, SUs, then Forest Cover
-            ' Polygons. The SU and FC inserts use positions 1 and 2.
+            ' Polygons. The SU and FC inserts use positions 1 and 2, capped at the node count.
             Tree.Nodes(0).Nodes.Insert(0, tnOpening)
 
 

@@ -123,8 +123,9 @@ Partial Public Class RESULTS
             newKey.Name = "Opening"
             newKey.Text = "Opening"
             newKey.BackColor = Color.CornflowerBlue
-            ' Fixed insert positions keep the Opening, SUs and Forest Cover Polygons order under
-            ' the root.
+            ' Insert positions keep the Opening, SUs and Forest Cover Polygons order under the root;
+            ' the SU and FC positions are capped at the node count, so a node loaded before the
+            ' others is appended.
             Tree.Nodes.Item(0).Nodes.Insert(0, newKey)
 
             Dim opening_att As New OpeningAttr
