@@ -529,8 +529,8 @@ Partial Public Class RESULTS
         FClist(SelectedFC).LayerList(SelectedLayer) = layer1
         Tree.SelectedNode.Nodes.Add(NewHeader)                  'New Header to end of tree
         Tree.SelectedNode = NewHeader
-        ' Setting SelectedNode raised AfterSelect, which set the flag to True again. Clearing it
-        ' here lets the next Validating store this tab's fields.
+        ' Setting SelectedNode raised AfterSelect, which clears the flag when it ends. Clearing it
+        ' here too lets the next Validating store this tab's fields.
         TreeSelectEvent = False          'Used by the validating events when selecting tree
         TabControl1.SelectTab(4)
 
@@ -554,8 +554,8 @@ Partial Public Class RESULTS
         FClist(SelectedFC).LayerList(SelectedLayer).SpeciesList(SelectedSpecies) = species1
         Tree.SelectedNode.Nodes.Add(NewHeader)                  'New Header to end of tree
         Tree.SelectedNode = NewHeader
-        ' AfterSelect for the new node has just set the flag. Clearing it lets the next Validating
-        ' store the species fields.
+        ' AfterSelect for the new node has just run and cleared the flag when it ended. It stays
+        ' cleared, so the next Validating stores the species fields.
         TreeSelectEvent = False
         TabControl1.SelectTab(5)
     End Sub
@@ -568,18 +568,17 @@ Partial Public Class RESULTS
         OpeningAttribute.GrossArea = txtGrossArea.Text.Trim
         OpeningAttribute.LicenseeID = txtLicenseeID.Text.Trim
         OpeningAttribute.MaxPermAccess = txtMaxPermAccess.Text.Trim
-        ' Combo text is stored untrimmed, while text box values are trimmed.
-        OpeningAttribute.OpeningCatCode = cmbOpenCatCode.Text
+        OpeningAttribute.OpeningCatCode = cmbOpenCatCode.Text.Trim
         OpeningAttribute.OpeningLocationName = txtLocationName.Text.Trim
-        OpeningAttribute.PreviousAgeClass = cmbPrevAgeClass.Text
-        OpeningAttribute.PreviousHeightClass = cmbPrevHeightClass.Text
+        OpeningAttribute.PreviousAgeClass = cmbPrevAgeClass.Text.Trim
+        OpeningAttribute.PreviousHeightClass = cmbPrevHeightClass.Text.Trim
         OpeningAttribute.PreviousSiteIndex = txtPrevSiteIndex.Text.Trim
-        OpeningAttribute.PreviousSiteSource = cmbPrevSiteSource.Text
-        OpeningAttribute.PreviousSpecies1 = cmbPrevSpecies1.Text
-        OpeningAttribute.PreviousSpecies2 = cmbPrevSpecies2.Text
-        OpeningAttribute.PreviousStandType = cmbPrevStandType.Text
-        OpeningAttribute.PreviousStockClass = cmbPrevStockClass.Text
-        OpeningAttribute.SitePlanExempt = cmbExempt.Text
+        OpeningAttribute.PreviousSiteSource = cmbPrevSiteSource.Text.Trim
+        OpeningAttribute.PreviousSpecies1 = cmbPrevSpecies1.Text.Trim
+        OpeningAttribute.PreviousSpecies2 = cmbPrevSpecies2.Text.Trim
+        OpeningAttribute.PreviousStandType = cmbPrevStandType.Text.Trim
+        OpeningAttribute.PreviousStockClass = cmbPrevStockClass.Text.Trim
+        OpeningAttribute.SitePlanExempt = cmbExempt.Text.Trim
     End Sub
 
     Private Sub TabPage3_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles TabPage3.Validating
@@ -629,28 +628,28 @@ Partial Public Class RESULTS
         FClist(SelectedFC).Area = txtFC_Area.Text.Trim
         FClist(SelectedFC).ReferenceYear = txtFC_RefYear.Text.Trim
         FClist(SelectedFC).LicenseeID = txtFC_LicenseeID.Text.Trim
-        FClist(SelectedFC).ReserveType = cmbFC_ReserveTypeCode.Text
-        FClist(SelectedFC).ReserveObjective = cmbFC_ReserveObjectiveCd.Text
-        FClist(SelectedFC).StockingStatus = cmbFC_StockingStatus.Text
-        FClist(SelectedFC).StockingType = cmbFC_StockingType.Text
-        FClist(SelectedFC).SiteIndex = txtFCSiteIndex.Text
-        FClist(SelectedFC).SiteIndexSource = cmbFC_SiteIndexSource.Text
-        FClist(SelectedFC).TreeCoverPatern = cmbFC_TreeCoverPatern.Text
+        FClist(SelectedFC).ReserveType = cmbFC_ReserveTypeCode.Text.Trim
+        FClist(SelectedFC).ReserveObjective = cmbFC_ReserveObjectiveCd.Text.Trim
+        FClist(SelectedFC).StockingStatus = cmbFC_StockingStatus.Text.Trim
+        FClist(SelectedFC).StockingType = cmbFC_StockingType.Text.Trim
+        FClist(SelectedFC).SiteIndex = txtFCSiteIndex.Text.Trim
+        FClist(SelectedFC).SiteIndexSource = cmbFC_SiteIndexSource.Text.Trim
+        FClist(SelectedFC).TreeCoverPatern = cmbFC_TreeCoverPatern.Text.Trim
         FClist(SelectedFC).ReEntryYr = txtFC_ReEntryYr.Text.Trim            'YR_ADDED
         'Non mapables in grid.  Must store in array
         FClist(SelectedFC).NonMapableCount = dgvNonMappable.Rows.Count - 1
         For index = 0 To FClist(SelectedFC).NonMapableCount - 1
             ' NonMapable entries are created on first use for rows beyond those already stored.
             If FClist(SelectedFC).NonMapable(index) Is Nothing Then FClist(SelectedFC).NonMapable(index) = New NonMapable
-            ' CStr of an empty cell gives "", so blank cells do not throw. A blank ID is only
-            ' reported, and the row is still stored.
-            If CStr(dgvNonMappable.Rows(index).Cells(0).Value).Trim.Length = 0 Then
+            ' Trim of an empty cell's CStr (Nothing) gives "", so blank cells do not throw. A blank
+            ' ID is only reported, and the row is still stored.
+            If Trim(CStr(dgvNonMappable.Rows(index).Cells(0).Value)).Length = 0 Then
                 MsgBox("You must have an id for non mapapble information for row: " & (index + 1).ToString)
             End If
-            FClist(SelectedFC).NonMapable(index).id = CStr(dgvNonMappable.Rows(index).Cells(0).Value).Trim
-            FClist(SelectedFC).NonMapable(index).StockingStatus = CStr(dgvNonMappable.Rows(index).Cells(1).Value).Trim
-            FClist(SelectedFC).NonMapable(index).StockingType = CStr(dgvNonMappable.Rows(index).Cells(2).Value).Trim
-            FClist(SelectedFC).NonMapable(index).Area = CStr(dgvNonMappable.Rows(index).Cells(3).Value).Trim
+            FClist(SelectedFC).NonMapable(index).id = Trim(CStr(dgvNonMappable.Rows(index).Cells(0).Value))
+            FClist(SelectedFC).NonMapable(index).StockingStatus = Trim(CStr(dgvNonMappable.Rows(index).Cells(1).Value))
+            FClist(SelectedFC).NonMapable(index).StockingType = Trim(CStr(dgvNonMappable.Rows(index).Cells(2).Value))
+            FClist(SelectedFC).NonMapable(index).Area = Trim(CStr(dgvNonMappable.Rows(index).Cells(3).Value))
         Next
         FClist(SelectedFC) = fci
     End Sub

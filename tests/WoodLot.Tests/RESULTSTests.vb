@@ -151,6 +151,41 @@ Public Class RESULTSTests
     End Sub
 
     <Fact>
+    Public Sub A_non_mappable_row_with_a_blank_cell_is_stored_and_written()
+        Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
+                      LoadSpatial(f.btnLoadFC, West, East)
+                      Dim fcs = f.Tree.Nodes(0).Nodes("FCs")
+                      SelectNode(f, fcs.Nodes(0))
+                      Type(f.dgvNonMappable, 0, 0, "NM1")
+                      Type(f.dgvNonMappable, 0, 1, "NSR")
+                      Type(f.dgvNonMappable, 0, 3, "0.4")
+                      SelectNode(f, fcs.Nodes(1))
+                      f.cmbProjection.Text = "NAD83 BC Albers                    EPSG:42102"
+                      Dim component = XDocument.Parse(Preview(f.btnGenerate)).Descendants(XName.Get("NonMappableComponent", "http://www.for.gov.bc.ca/schema/results")).Single
+                      Assert.Equal({"NM1", "NSR", "", "0.4"}, component.Elements.Select(Function(e) e.Value))
+                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Codes_typed_after_the_blanks_a_new_record_shows_reach_the_submission()
+        Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
+                      Click(f.btnOpeningNoSpatial)
+                      LoadSpatial(f.btnLoadFC, West)
+                      Dim root = f.Tree.Nodes(0)
+                      SelectNode(f, root.Nodes("Opening"))
+                      Edit(f.cmbPrevSpecies1, f.cmbPrevSpecies1.Text & "FDC")
+                      SelectNode(f, root.Nodes("FCs").Nodes(0))
+                      Edit(f.cmbFC_StockingStatus, f.cmbFC_StockingStatus.Text & "MAT")
+                      Edit(f.txtFCSiteIndex, f.txtFCSiteIndex.Text & "22")
+                      SelectNode(f, root.Nodes("Opening"))
+                      f.cmbProjection.Text = "NAD83 BC Albers                    EPSG:42102"
+                      Dim doc = XDocument.Parse(Preview(f.btnGenerate))
+                      Dim value = Function(name As String) doc.Descendants(XName.Get(name, "http://www.for.gov.bc.ca/schema/results")).Single.Value
+                      Assert.Equal({"FDC", "22"}, {value("previousSpecies1Code"), value("siteIndex")})
+                  End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Selecting_a_node_highlights_its_polygon()
         Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
                       LoadSpatial(f.btnLoadSU, West, East)
