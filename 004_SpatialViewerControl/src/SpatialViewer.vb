@@ -675,7 +675,11 @@ Public Class SpatialViewer
         Features(index) = pts
     End Sub
 
-    Private Sub chkCenter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCenter.CheckedChanged, chkDrawNode.CheckedChanged
+    Private Sub chkCenter_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkCenter.CheckedChanged
+        PictureBox1.Refresh()
+    End Sub
+
+    Private Sub chkDrawNode_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkDrawNode.CheckedChanged
         PictureBox1.Refresh()
     End Sub
 
@@ -990,7 +994,7 @@ Public Class SpatialViewer
     ''' ring (holes stay open when filled), then the selection and the marks the check boxes ask for.
     ''' </summary>
     Private Sub PictureBox1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
-        If Features Is Nothing OrElse Not Scale_value > 0 Then Exit Sub
+        If Features Is Nothing Or Not Scale_value > 0 Then Exit Sub
 
         Dim g As Graphics = e.Graphics
         Dim Pen_selected As New System.Drawing.Pen(Color.Turquoise, 6)
@@ -998,29 +1002,41 @@ Public Class SpatialViewer
         Dim Pen_Ring As New System.Drawing.Pen(Color.Black, 2)
         Dim Pen_Seg As New System.Drawing.Pen(Color.Blue, 4)
         Dim Fill_Brush As New SolidBrush(Color.FromArgb(100, Color.Green))
+        Dim r, n As Integer
 
         For f As Integer = 0 To Features.Count - 1
             Dim rings As List(Of List(Of PointD)) = Parts(Features(f))
             Dim selected As Boolean = (f = SelectedFeature)
-            Dim pen As Pen = If(selected, Pen_selected, Pen_Unselected)
+            Dim pen As Pen = Pen_Unselected
+            If selected Then pen = Pen_selected
+
+            ' Each ring's points in pixels.
+            Dim screenRings As New List(Of PointF())
+            For r = 0 To rings.Count - 1
+                Dim ptfs(rings(r).Count - 1) As PointF
+                For n = 0 To rings(r).Count - 1
+                    ptfs(n) = ToScreen(rings(r)(n))
+                Next n
+                screenRings.Add(ptfs)
+            Next r
 
             If GeometryType = 2 And (chkFillAll.Checked Or (chkFillSel.Checked And selected)) Then
                 ' Alternate filling leaves the holes open.
                 Dim path As New Drawing2D.GraphicsPath(Drawing2D.FillMode.Alternate)
-                For Each ring As List(Of PointD) In rings
-                    If ring.Count > 2 Then path.AddPolygon(ring.ConvertAll(AddressOf ToScreen).ToArray)
-                Next
+                For r = 0 To rings.Count - 1
+                    If rings(r).Count > 2 Then path.AddPolygon(screenRings(r))
+                Next r
                 g.FillPath(Fill_Brush, path)
             End If
 
-            For r As Integer = 0 To rings.Count - 1
+            For r = 0 To rings.Count - 1
                 Dim ring As List(Of PointD) = rings(r)
-                Dim ptfs() As PointF = ring.ConvertAll(AddressOf ToScreen).ToArray
+                Dim ptfs() As PointF = screenRings(r)
                 Select Case GeometryType
                     Case 0
-                        For Each ptf As PointF In ptfs
-                            g.DrawRectangle(pen, ptf.X - 3, ptf.Y - 3, 6, 6)
-                        Next
+                        For n = 0 To ptfs.Length - 1
+                            g.DrawRectangle(pen, ptfs(n).X - 3, ptfs(n).Y - 3, 6, 6)
+                        Next n
                     Case 1
                         If ptfs.Length > 1 Then g.DrawLines(pen, ptfs)
                     Case 2
@@ -1033,7 +1049,7 @@ Public Class SpatialViewer
                         End If
                 End Select
 
-                For n As Integer = 0 To ring.Count - 1
+                For n = 0 To ring.Count - 1
                     If chkDrawNode.Checked Then g.FillRectangle(Brushes.Black, ptfs(n).X - 2, ptfs(n).Y - 2, 4, 4)
                     If chkMarkTol.Checked And n < ring.Count - 1 Then
                         If Math.Sqrt((ring(n).X - ring(n + 1).X) ^ 2 + (ring(n).Y - ring(n + 1).Y) ^ 2) < Val(txtTol.Text) Then
@@ -1042,21 +1058,22 @@ Public Class SpatialViewer
                     End If
                     ' A ring's first node takes the node before its closing node as its neighbour;
                     ' a line's end nodes have no angle.
-                    Dim A, c As PointD
-                    If GeometryType = 2 And n < ring.Count - 1 And ring.Count > 2 Then
-                        A = ring(If(n = 0, ring.Count - 2, n - 1))
-                        c = ring(n + 1)
-                    ElseIf GeometryType = 1 And n > 0 And n < ring.Count - 1 Then
+                    Dim A As PointD = Nothing
+                    Dim c As PointD = Nothing
+                    If GeometryType = 2 And n = 0 And ring.Count > 2 Then
+                        A = ring(ring.Count - 2)
+                        c = ring(1)
+                    ElseIf (GeometryType = 2 And n < ring.Count - 1 And ring.Count > 2) Or (GeometryType = 1 And n > 0 And n < ring.Count - 1) Then
                         A = ring(n - 1)
                         c = ring(n + 1)
-                    Else
-                        Continue For
                     End If
-                    If chkMarkAngle.Checked AndAlso Math.Abs(GetAngle(A.X, A.Y, ring(n).X, ring(n).Y, c.X, c.Y)) < Val(txtAngle.Text) Then
-                        g.DrawEllipse(Pens.Orange, ptfs(n).X - 8, ptfs(n).Y - 8, 16, 16)
+                    If chkMarkAngle.Checked And Not A Is Nothing Then
+                        If Math.Abs(GetAngle(A.X, A.Y, ring(n).X, ring(n).Y, c.X, c.Y)) < Val(txtAngle.Text) Then
+                            g.DrawEllipse(Pens.Orange, ptfs(n).X - 8, ptfs(n).Y - 8, 16, 16)
+                        End If
                     End If
-                Next
-            Next
+                Next n
+            Next r
         Next
 
         ' The selected node and its segment to the next node.
@@ -1095,9 +1112,12 @@ Public Class SpatialViewer
             Return result
         End If
         Dim start As Integer = 0
-        For i As Integer = 1 To pts.Count - 1
+        Dim ring As New List(Of PointD)
+        For i As Integer = 0 To pts.Count - 1
+            ring.Add(pts(i))
             If pts(i) = pts(start) And i > start Then
-                result.Add(pts.GetRange(start, i - start + 1))
+                result.Add(ring)
+                ring = New List(Of PointD)
                 start = i + 1
             End If
         Next
