@@ -1,8 +1,9 @@
 #!/usr/bin/env bash
-# Builds the program and starts it, under xvfb-run where there is no display.
+# Installs what the program needs, builds it and starts it, under xvfb-run where there is no display.
 set -euo pipefail
 cd "$(dirname "$0")"
-dotnet build 002_WoodLotapp/src/WoodLotapp.vbproj -nologo -v q >/dev/null
+bash setup.sh
+dotnet build 002_WoodLotapp/src/WoodLotapp.vbproj -nologo -v q
 export MONO_IOMAP=all
 exe=002_WoodLotapp/src/bin/Debug/net48/WoodLotapp.exe
 if [ -n "${DISPLAY:-}" ]; then exec mono "$exe"; else exec xvfb-run -a -s "-screen 0 1280x1024x24" mono "$exe"; fi

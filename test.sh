@@ -2,12 +2,7 @@
 # Installs what the project needs (Mono, Xvfb, shapelib), builds every part and runs all tests.
 set -euo pipefail
 cd "$(dirname "$0")"
-export DEBIAN_FRONTEND=noninteractive
-if ! command -v mono >/dev/null || ! command -v xvfb-run >/dev/null || ! command -v shpcreate >/dev/null \
-   || ! ldconfig -p | grep libshp.so.2 >/dev/null; then
-    apt-get update -qq
-    apt-get install -y -qq mono-complete xvfb xauth libshp2 shapelib >/dev/null
-fi
+bash setup.sh
 dotnet build WoodLot.sln -nologo -v q
 runner=$(find "${NUGET_PACKAGES:-$HOME/.nuget/packages}/xunit.runner.console/2.9.3" -path '*net472/xunit.console.exe' | head -n 1)
 export MONO_IOMAP=all HOME="${TEST_HOME:-$(mktemp -d)}"

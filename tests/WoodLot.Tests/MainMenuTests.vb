@@ -4,6 +4,21 @@ Imports Settings = WoodLot_app.My.MySettings
 
 Public Class MainMenuTests
     <Fact>
+    Public Sub The_About_box_shows_as_the_menu_opens_and_again_from_its_button()
+        Dim shown As Integer = 0
+        Dim about = InWindow(Of About)(Sub(a)
+                                           shown += 1
+                                           Click(a.btnOK)
+                                       End Sub)
+        Dim menu As New MainMenu
+        Answer(Sub() menu.Show(), about)
+        Assert.Equal(1, shown)
+        Answer(Sub() Click(menu.btnAbout), about)
+        Assert.Equal(2, shown)
+        menu.Close()
+    End Sub
+
+    <Fact>
     Public Sub Clear_Preferences_resets_the_settings_on_OK_only()
         Dim menu As New MainMenu
         Settings.Default.EmailAddress = "someone@example.com"

@@ -25,6 +25,59 @@ Public Class SpatialViewerTests
         Return shown
     End Function
 
+    ''' <summary>
+    ''' The map coordinates the viewer shows for the mouse at a pixel of the map.
+    ''' </summary>
+    Private Shared Function Hover(ByVal viewer As SpatialViewer, ByVal x As Integer, ByVal y As Integer) As Double()
+        Raise(viewer.PictureBox1, "OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, x, y, 0))
+        Return {Val(viewer.txtEasting.Text), Val(viewer.txtNorthing.Text)}
+    End Function
+
+    Private Shared Sub Mouse(ByVal viewer As SpatialViewer, ByVal action As String, ByVal button As MouseButtons, ByVal x As Integer, ByVal y As Integer)
+        Raise(viewer.PictureBox1, action, New MouseEventArgs(button, 1, x, y, 0))
+    End Sub
+
+    <Fact>
+    Public Sub Go_centres_the_map_a_drag_pans_it_and_clicks_zoom_in_and_out()
+        Dim viewer = PolygonViewer(Square)
+        viewer.txtEasting.Text = "30"
+        viewer.txtNorthing.Text = "70"
+        Click(viewer.btnGo)
+        Assert.Equal({30.0, 70.0}, {viewer.map_center.X, viewer.map_center.Y})
+
+        Dim cx = viewer.PictureBox1.Width \ 2
+        Dim cy = viewer.PictureBox1.Height \ 2
+        Dim centre = Hover(viewer, cx, cy)
+        Dim unit = Hover(viewer, cx + 10, cy)(0) - centre(0)
+        Mouse(viewer, "OnMouseDown", MouseButtons.Left, cx, cy)
+        Mouse(viewer, "OnMouseMove", MouseButtons.Left, cx + 10, cy + 10)
+        Mouse(viewer, "OnMouseUp", MouseButtons.Left, cx + 10, cy + 10)
+        Dim dragged = Hover(viewer, cx + 10, cy + 10)
+        Assert.Equal(centre(0), dragged(0), 6)
+        Assert.Equal(centre(1), dragged(1), 6)
+
+        Dim clicked = Hover(viewer, cx + 20, cy)
+        Mouse(viewer, "OnMouseDown", MouseButtons.Left, cx + 20, cy)
+        Mouse(viewer, "OnMouseUp", MouseButtons.Left, cx + 20, cy)
+        Assert.Equal(clicked(0), viewer.map_center.X, 6)
+        Assert.Equal(unit / 2, Hover(viewer, cx + 10, cy)(0) - Hover(viewer, cx, cy)(0), 6)
+        Mouse(viewer, "OnMouseDown", MouseButtons.Right, cx, cy)
+        Mouse(viewer, "OnMouseUp", MouseButtons.Right, cx, cy)
+        Assert.Equal(unit, Hover(viewer, cx + 10, cy)(0) - Hover(viewer, cx, cy)(0), 6)
+    End Sub
+
+    <Fact>
+    Public Sub Show_Attributes_lists_the_selected_features_own_names_and_values()
+        Dim file = MakeShapeFile("polygon", {Square, TestData.SquareWithHole}, {"1 12.5", "2 7.25"})
+        Dim viewer = PolygonViewer()
+        Answer(Sub() Click(CType(viewer.ParentForm, MapEdit).btnLoadShape), FileName(file & ".shp"))
+        Click(viewer.btnSelect)
+        Click(viewer.btnSelect)
+        viewer.rdbAttrib.Checked = True
+        Dim rows = viewer.grdCoords.Rows.Cast(Of DataGridViewRow).Take(2)
+        Assert.Equal({"ID 2", "AREA 7.25"}, rows.Select(Function(row) row.Cells(0).Value & " " & row.Cells(1).Value))
+    End Sub
+
     <Fact>
     Public Sub Paints_outline_fill_hole_and_selected_ring()
         Dim viewer = PolygonViewer(TestData.SquareWithHole)
