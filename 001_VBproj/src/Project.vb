@@ -761,10 +761,10 @@ Public Class Project
         Private Sub forward(ByVal q As Geographic, ByVal p As Planar)
             Dim a As Double = currentSpheroid.getA()
             Dim ee As Double = currentSpheroid.getE()
-            p.x = a * (q.lon - L0)
+            p.x = a * (q.lon - L0) + X0
             ' y = a/2·ln((1 + sinφ)/(1 - sinφ)·((1 - e sinφ)/(1 + e sinφ))^e). At φ = ±90° the
             ' first ratio divides by zero.
-            p.y = a / 2 * Math.Log((1 + Math.Sin(q.lat)) / (1 - Math.Sin(q.lat)) * Math.Pow(((1 - ee * Math.Sin(q.lat)) / (1 + ee * Math.Sin(q.lat))), ee))
+            p.y = a / 2 * Math.Log((1 + Math.Sin(q.lat)) / (1 - Math.Sin(q.lat)) * Math.Pow(((1 - ee * Math.Sin(q.lat)) / (1 + ee * Math.Sin(q.lat))), ee)) + Y0
 
         End Sub
 
@@ -775,7 +775,7 @@ Public Class Project
             Dim latOld As Double
             Dim latNew As Double
             Dim lon As Double
-            Dim t As Double = Math.Exp(-p.y / a)
+            Dim t As Double = Math.Exp(-(p.y - Y0) / a)
             ' Starts from the spherical latitude. The loop then refines it until one pass
             ' changes it by at most 1e-14 rad, with no cap on the number of passes.
             latOld = PI / 2 - 2 * Math.Atan(t)
@@ -787,7 +787,7 @@ Public Class Project
                 latOld = latNew
             Loop While (eps > 0.00000000000001)
 
-            lon = p.x / a + L0
+            lon = (p.x - X0) / a + L0
             q.lat = latOld
             q.lon = lon
         End Sub
@@ -918,6 +918,9 @@ Public Class Project
             Dim lambdaMDelta As Double
             Dim cosArc As Double
             Dim deltaSigma As Double
+            ' The change in lambda settles near 1e-12 rad, not at zero; nearly antipodal points
+            ' may not settle at all, so the loop stops after 100 passes.
+            Dim iterations As Integer = 0
 
             ' Reduced latitudes, atan((1 - f)·tan φ).
             Dim u1 As Double = Math.Atan((1.0 - f) * Math.Tan(r.lat))
@@ -935,15 +938,19 @@ Public Class Project
 
             Do
                 cosArc = s1 * s2 + cosSquaredAlpha * cosSigma * sinLambdaM
-                sigma = Math.Acos(cosArc)
-                alpha1 = Math.Asin(cosSquaredAlpha * cosSigma * sinSigma / Math.Sin(sigma))
+                sigma = Math.Acos(Math.Min(cosArc, 1.0))
+                ' Coincident points have no arc, and sin(sigma) = 0 would divide zero by zero.
+                If sigma = 0 Then Return 0
+                ' Rounding can take the sine just past 1 on the equator, where asin gives NaN.
+                alpha1 = Math.Asin(Math.Min(Math.Max(cosSquaredAlpha * cosSigma * sinSigma / Math.Sin(sigma), -1.0), 1.0))
                 cos2sigmaM = Math.Acos(cosArc - (2.0 * s1 * s2) / (Math.Cos(alpha1) * Math.Cos(alpha1)))
                 deltaLambdaM = deltaLongitude(alpha1, sigma, cos2sigmaM)
                 lambdaMDelta = lambdaM - (cosLambdaM + deltaLambdaM)
                 lambdaM = cosLambdaM + deltaLambdaM
                 sinLambdaM = Math.Cos(lambdaM)
                 sinSigma = Math.Sin(lambdaM)
-            Loop While Math.Abs(lambdaMDelta) > 1.0E-32
+                iterations += 1
+            Loop While Math.Abs(lambdaMDelta) > 1.0E-12 And iterations < 100
 
             c = mu2(alpha1)
             capA = bigA(c)
@@ -981,6 +988,7 @@ Public Class Project
             Dim lambdaMDelta As Double
             Dim cosArc As Double
             Dim deltaSigma As Double
+            Dim iterations As Integer = 0
 
             Dim u1 As Double = Math.Atan((1.0 - f) * Math.Tan(r.lat))
             Dim u2 As Double = Math.Atan((1.0 - f) * Math.Tan(s.lat))
@@ -997,16 +1005,19 @@ Public Class Project
 
             Do
                 cosArc = s1 * s2 + cosSquaredAlpha * cosSigma * sinLambdaM
-                sigma = Math.Acos(cosArc)
-                alpha1 = Math.Asin(cosSquaredAlpha * cosSigma * sinSigma / Math.Sin(sigma))
+                sigma = Math.Acos(Math.Min(cosArc, 1.0))
+                ' Coincident points have no arc, and sin(sigma) = 0 would divide zero by zero.
+                If sigma = 0 Then Return 0
+                ' Rounding can take the sine just past 1 on the equator, where asin gives NaN.
+                alpha1 = Math.Asin(Math.Min(Math.Max(cosSquaredAlpha * cosSigma * sinSigma / Math.Sin(sigma), -1.0), 1.0))
                 cos2sigmaM = Math.Acos(cosArc - (2.0 * s1 * s2) / (Math.Cos(alpha1) * Math.Cos(alpha1)))
                 deltaLambdaM = deltaLongitude(alpha1, sigma, cos2sigmaM)
                 lambdaMDelta = lambdaM - (cosLambdaM + deltaLambdaM)
                 lambdaM = cosLambdaM + deltaLambdaM
                 sinLambdaM = Math.Cos(lambdaM)
                 sinSigma = Math.Sin(lambdaM)
-
-            Loop While Math.Abs(lambdaMDelta) > 1.0E-32
+                iterations += 1
+            Loop While Math.Abs(lambdaMDelta) > 1.0E-12 And iterations < 100
 
             c = mu2(alpha1)
             capA = bigA(c)
@@ -1069,6 +1080,7 @@ Public Class Project
             Dim sinDeltaSigma As Double
             Dim lambda As Double
             Dim x As Double
+            Dim iterations As Integer = 0
 
 
             Do
@@ -1077,8 +1089,9 @@ Public Class Project
                     (-1 + 2 * (Math.Cos(cos2sigmaM) * Math.Cos(cos2sigmaM))))
                 deltaSigmaTrunc = z - (y + deltaSigma)
                 z = y + deltaSigma
+                iterations += 1
 
-            Loop While Math.Abs(deltaSigmaTrunc) > 1.0E-32
+            Loop While Math.Abs(deltaSigmaTrunc) > 1.0E-12 And iterations < 100
 
             cosDeltaSigma = Math.Cos(z)
             sinDeltaSigma = Math.Sin(z)

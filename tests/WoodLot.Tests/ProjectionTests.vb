@@ -85,5 +85,26 @@ Public Class ProjectionTests
         Dim t As Project.Geographic = grs80.project(r, 100000, 45 * Math.PI / 180)
         Assert.Equal(49.88162073, t.lat * 180 / Math.PI, 7)
         Assert.Equal(-122.11614519, t.lon * 180 / Math.PI, 7)
+
+        Assert.Equal(0.0, grs80.distance(r, r))
+        Dim west As New Project.Geographic(0, -123 * Math.PI / 180)
+        Dim east As New Project.Geographic(0, -120 * Math.PI / 180)
+        Assert.Equal(333958.472, grs80.distance(west, east), 2)
+        Assert.Equal(90.0, grs80.direction(west, east) * 180 / Math.PI, 5)
+        Dim nearlyOpposite As New Project.Geographic(0.5 * Math.PI / 180, 179.7 * Math.PI / 180)
+        Assert.InRange(grs80.distance(New Project.Geographic(0, 0), nearlyOpposite), 19900000.0, 20000000.0)
+    End Sub
+
+    <Fact>
+    Public Sub Mercator_applies_its_false_easting_and_northing()
+        Dim m As New Project.Mercator
+        m.setParameters(-123, 500000, 100)
+        Dim p As New Project.Planar
+        m.asPlanar(New Project.Geographic(0, -123), p)
+        Assert.Equal({500000.0, 100.0}, {p.x, p.y})
+        Dim q As New Project.Geographic
+        m.asGeographic(New Project.Planar(500000, 6285000.3363 + 100), q)
+        Assert.Equal(49.25, q.lat, 7)
+        Assert.Equal(-123.0, q.lon, 7)
     End Sub
 End Class

@@ -22,15 +22,18 @@ Module Ui
 
     ''' <summary>
     ''' Types a value into a grid cell through its editing control, as a user does; typing into
-    ''' the grid's new-row line commits it.
+    ''' the grid's new-row line commits it. The checks that a focus change raises on the way are
+    ''' answered with OK.
     ''' </summary>
     Public Sub Type(ByVal grid As DataGridView, ByVal row As Integer, ByVal column As Integer, ByVal value As String)
         MoveFocus(grid)
-        grid.CurrentCell = grid.Rows(row).Cells(column)
-        grid.BeginEdit(True)
-        grid.EditingControl.Text = value
-        grid.NotifyCurrentCellDirty(True)
-        grid.EndEdit()
+        Answer(Sub()
+                   grid.CurrentCell = grid.Rows(row).Cells(column)
+                   grid.BeginEdit(True)
+                   grid.EditingControl.Text = value
+                   grid.NotifyCurrentCellDirty(True)
+                   grid.EndEdit()
+               End Sub)
     End Sub
 
     ''' <summary>
