@@ -17,8 +17,8 @@ Public Class ShapeFileReader
     Private pDefaultDirectory As String = "C:\"
     Public GeometryType As Integer = -1
     ''' <summary>
-    ''' When this is not -1, it replaces the type detected from the file. 1 copies line vertices and
-    ''' 2 applies ring closing.
+    ''' When this is not -1, it replaces the type detected from the file. 0 and 1 copy point and line
+    ''' vertices and 2 applies ring closing.
     ''' </summary>
     Public GeometryTypeOverride As Integer = -1 'default when not specified
     Public AttributeNames As List(Of String)
@@ -67,6 +67,7 @@ Public Class ShapeFileReader
             End With
         Catch exp As Exception
             MessageBox.Show(exp.Message)
+            Exit Sub
         End Try
         ' This drops the four-character ".shp" so SHPOpen and DBFOpen get the shared base name.
         ' For example, "C:\maps\roads.shp" becomes "C:\maps\roads".
@@ -105,6 +106,8 @@ Public Class ShapeFileReader
 
         Catch
             MsgBox(("Invalid Shape file name.  Error description= " & Err.Description))
+            ' The shape file may have opened before its table failed.
+            If hSHP <> IntPtr.Zero Then SHPDLL.SHPClose(hSHP)
             OpenFile = 1
             Exit Function
         End Try
@@ -119,6 +122,8 @@ Public Class ShapeFileReader
             SHPDLL.SHPGetInfo(hSHP, iLayer, lShapeType, padfMinBound, padfMaxBound)
         Catch
             MsgBox("Invalid Shape file.  Error description = " & Err.Description)
+            SHPDLL.SHPClose(hSHP)
+            SHPDLL.DBFClose(hDBFHandle)
             OpenFile = 2
             Exit Function
         End Try
@@ -126,11 +131,11 @@ Public Class ShapeFileReader
         If GeometryTypeOverride = -1 Then
             Select Case lShapeType
                 Case 1, 8, 11, 18, 21, 28
-                    GeometryType = 0 'polygon, for clsShapeFileReader
+                    GeometryType = 0 'point, for clsShapeFileReader
                 Case 3, 13, 23
                     GeometryType = 1 'linestring, for clsShapeFileReader
                 Case 5, 15, 25
-                    GeometryType = 2 'point, for clsShapeFileReader
+                    GeometryType = 2 'polygon, for clsShapeFileReader
                 Case Else 'undefined
                     ' Unlisted type codes leave GeometryType at -1. Then no vertices are copied,
                     ' and only the envelope and attributes are read.
@@ -162,6 +167,7 @@ Public Class ShapeFileReader
 
         Next chFieldName
         AttributeValues = New ArrayList
+        features = New List(Of List(Of PointD))
 
         Dim vertex As Double()
         Dim vertex2 As Double()
@@ -202,11 +208,16 @@ Public Class ShapeFileReader
             vertex2 = New Double(dfMinBound.nVertices - 1) {}
             ' nVertices doubles are copied from native memory into managed arrays before the
             ' geometry is built.
-            Marshal.Copy(dfMinBound.padfX, vertex, 0, dfMinBound.nVertices)
-            Marshal.Copy(dfMinBound.padfY, vertex2, 0, dfMinBound.nVertices)
+            ' A null shape has no vertex arrays at all.
+            If dfMinBound.nVertices > 0 Then
+                Marshal.Copy(dfMinBound.padfX, vertex, 0, dfMinBound.nVertices)
+                Marshal.Copy(dfMinBound.padfY, vertex2, 0, dfMinBound.nVertices)
+            End If
+            SHPDLL.SHPDestroyObject(hEntity)
 
             pointList = New List(Of PointD)
             rngV = New PointD
+            iLastPart = 0
 
             If (GeometryType = 2) Then
                 For inVerIdx = 0 To dfMinBound.nVertices - 1
@@ -254,7 +265,7 @@ Public Class ShapeFileReader
                 End If
             End If
 
-            If (GeometryType = 1) Then
+            If (GeometryType = 1 Or GeometryType = 0) Then
                 For inVerIdx = 0 To dfMinBound.nVertices - 1
                     Dim p As New PointD
                     If inVerIdx = 0 Then
@@ -335,7 +346,6 @@ Public Class ShapeFileReader
 
         Next iShape
 
-        SHPDLL.SHPDestroyObject((hEntity))
         ' Both native handles are released before success is reported.
         SHPDLL.SHPClose(hSHP)
         SHPDLL.DBFClose(hDBFHandle)

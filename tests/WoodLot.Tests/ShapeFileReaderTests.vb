@@ -42,6 +42,23 @@ Public Class ShapeFileReaderTests
     End Sub
 
     <Fact>
+    Public Sub Reads_points_then_a_null_shape_after_a_holed_polygon_from_a_second_file()
+        Dim reader As New ShapeFileReader.ShapeFileReader
+        reader.FileName = MakeShapeFile("point", {"5 6", "7 8"}, {"1 1", "2 2"})
+        Assert.Equal(0, reader.OpenFile())
+        Assert.Equal(0, reader.GeometryType)
+        Assert.Equal({5.0, 8.0}, {reader.features(0)(0).X, reader.features(1)(0).Y})
+
+        reader.FileName = MakeShapeFile("polygon", {SquareWithHole, ""}, {"1 1", "2 2"})
+        Dim result As Integer
+        Assert.Empty(Answer(Sub() result = reader.OpenFile(), OK))
+        Assert.Equal(0, result)
+        Assert.Equal(2, reader.features.Count)
+        Assert.Equal(2, reader.AttributeValues.Count)
+        Assert.Empty(reader.features(1))
+    End Sub
+
+    <Fact>
     Public Sub A_missing_or_cancelled_file_returns_1_with_a_message()
         Dim reader As New ShapeFileReader.ShapeFileReader
         reader.FileName = "/nonexistent/blocks"
