@@ -147,8 +147,8 @@ Public Class SpatialViewer
                 ' since the last MouseMove.
                 dx = mouse_up.X - mouse_down.X
                 dy = mouse_up.Y - mouse_down.Y
-                'Save the new center coordinates.
-                map_center.X = map_center.X + dx * Scale_value
+                'Save the new center coordinates, with the signs MouseMove uses.
+                map_center.X = map_center.X - dx * Scale_value
                 map_center.Y = map_center.Y + dy * Scale_value
             End If
         End If
@@ -399,6 +399,8 @@ Public Class SpatialViewer
             If SelectSeg > -1 Then
                 Dim SpatData As List(Of PointD) = Features(SelectedFeature)
                 SpatData.RemoveAt(SelectSeg)
+                ' After the last node goes, the new last node is selected.
+                If SelectSeg > SpatData.Count - 1 Then SelectSeg = SpatData.Count - 1
                 Features(SelectedFeature) = SpatData
                 SpatData = Features(SelectedFeature)
                 grdCoords.Rows.Clear()
@@ -439,7 +441,11 @@ Public Class SpatialViewer
                             If RingComplete Then
                                 ' remove the feature as well as its records.
                                 Features.RemoveAt(SelectedFeature)
-
+                                If Not AttributeValues Is Nothing Then AttributeValues.RemoveAt(SelectedFeature)
+                                ' As for a whole feature below, there are no nodes left to show.
+                                grdCoords.Rows.Clear()
+                                PictureBox1.Refresh()
+                                Exit Sub
                             End If
                             Exit For
                         Else
@@ -467,6 +473,7 @@ Public Class SpatialViewer
                 ' The removed feature's list object itself goes to ClipBoard.
                 ClipBoard = Features(SelectedFeature)
                 Features.RemoveAt(SelectedFeature)
+                If Not AttributeValues Is Nothing Then AttributeValues.RemoveAt(SelectedFeature)
                 grdCoords.Rows.Clear()
             End If
         End If
@@ -481,7 +488,8 @@ Public Class SpatialViewer
     ''' closed ring.
     ''' </summary>
     Private Sub btnAppend_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAppend.Click
-        If Not Features Is Nothing Then
+        ' ClipBoard stays Nothing until something is deleted or reversed.
+        If Not Features Is Nothing And Not ClipBoard Is Nothing Then
             If SelectedFeature < Features.Count Then
                 If SelectedFeature = -1 Then
                     ' create new Feature.
@@ -713,8 +721,7 @@ Public Class SpatialViewer
         If SelectedFeature > -1 Then
             Try
                 Dim sqlb As New SQLGeomBuilder.SQLGeomBuilder
-                ' Builds the feature as a polygon (2) whatever GeometryType is set to.
-                Dim SqlGeom As Microsoft.SqlServer.Types.SqlGeometry = sqlb.Array2SQLGeom(Features(SelectedFeature), 2)
+                Dim SqlGeom As Microsoft.SqlServer.Types.SqlGeometry = sqlb.Array2SQLGeom(Features(SelectedFeature), GeometryType)
                 SqlGeom = SqlGeom.MakeValid()
 
                 MsgBox("Feature valid test returns: " & SqlGeom.STIsValid().ToString)

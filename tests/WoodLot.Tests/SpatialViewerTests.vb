@@ -138,6 +138,32 @@ Public Class SpatialViewerTests
     End Sub
 
     <Fact>
+    Public Sub Deleting_a_last_node_ring_or_feature_keeps_the_rest_in_step()
+        Dim viewer = PolygonViewer(Square, TestData.SquareWithHole, Square)
+        Click(viewer.btnAppend)
+        Assert.Equal(3, viewer.SpatialData.Count)
+        viewer.AttributeValues = New ArrayList From {New List(Of String) From {"1"}, New List(Of String) From {"2"}, New List(Of String) From {"3"}}
+        Click(viewer.btnSelect)
+        Click(viewer.btnDel)
+        Assert.Equal({"2", "3"}, viewer.AttributeValues.Cast(Of List(Of String)).Select(Function(a) a(0)))
+        Click(viewer.btnSelect)
+        Click(viewer.btnSelectRing)
+        Click(viewer.btnDel)
+        Assert.Single(viewer.SpatialData)
+        Assert.Equal({"2"}, viewer.AttributeValues.Cast(Of List(Of String)).Select(Function(a) a(0)))
+
+        Forms.FTA_Road.features = {"0 0 10 0 20 0"}.Select(AddressOf GeometryTests.Points).ToList
+        Dim edit As New RoadMapEdit
+        edit.Show()
+        Dim line = edit.SpatialViewer1
+        Click(line.btnSelect)
+        Steps(line, 3)
+        Click(line.btnDel)
+        Click(line.btnDel)
+        Assert.Equal({0.0}, line.SpatialData(0).Select(Function(p) p.X))
+    End Sub
+
+    <Fact>
     Public Sub Reverse_Ring_reverses_the_selected_ring_only()
         Dim viewer = PolygonViewer(TestData.SquareWithHole)
         Click(viewer.btnSelect)
