@@ -130,14 +130,18 @@ Public Class FTA_Road
                 Next
 
 
-                'Draw the lines.
-                If SelectedLine = feature_num Then
-                    .DrawLines(road_section_pen, point_array)
-                Else
-                    .DrawLines(selected_pen, point_array)
+                'Draw the lines. DrawLines needs two points, so a shorter section is not drawn.
+                If point_array.Length > 1 Then
+                    If SelectedLine = feature_num Then
+                        .DrawLines(road_section_pen, point_array)
+                    Else
+                        .DrawLines(selected_pen, point_array)
+                    End If
                 End If
             End With
         Next
+        road_section_pen.Dispose()
+        selected_pen.Dispose()
     End Sub
 #End Region
 
@@ -159,12 +163,14 @@ Public Class FTA_Road
             map_width = maxX - minX
             map_height = maxY - minY
         End If
-        ' The grid is rebuilt with one empty row per feature, so row n pairs with features(n).
-        ' Attributes typed before the dialog are discarded.
-        DataGridView1.Rows.Clear()
-        For Each polygon In features
-            DataGridView1.Rows.Add()
-        Next
+        ' New linework gets the grid rebuilt with one empty row per feature, so row n pairs with
+        ' features(n). Otherwise the attributes typed before the dialog stay.
+        If SpatialChanged Then
+            DataGridView1.Rows.Clear()
+            For Each polygon In features
+                DataGridView1.Rows.Add()
+            Next
+        End If
         PictureBox1.Refresh()
     End Sub
 
@@ -239,7 +245,7 @@ Public Class FTA_Road
         Submission.Append("http://www.for.gov.bc.ca/schema/rrs ")
         Submission.Append("http://www.for.gov.bc.ca/schema/rrs/1/xsd/MOF/mof-rrs.xsd"">" & vbCrLf)
         Submission.Append("<esf:submissionMetadata>" & vbCrLf)
-        Submission.Append("   <esf:emailAddress>" & txtEmail.Text & "</esf:emailAddress>" & vbCrLf)
+        Submission.Append("   <esf:emailAddress>" & Security.SecurityElement.Escape(txtEmail.Text) & "</esf:emailAddress>" & vbCrLf)
         Submission.Append("   <esf:telephoneNumber>" & txtPhone.Text & "</esf:telephoneNumber>" & vbCrLf)
         Submission.Append("</esf:submissionMetadata>" & vbCrLf)
         Submission.Append("<esf:submissionContent>" & vbCrLf)
@@ -273,8 +279,8 @@ Public Class FTA_Road
             ' File type, management unit type and associated submission are always written with
             ' the fixed values shown.
             Submission.Append("            <rrs:fileType>" & "B01" & "</rrs:fileType>" & vbCrLf)
-            Submission.Append("            <rrs:applicationDescription>" & txtAppDesc.Text & "</rrs:applicationDescription>" & vbCrLf)
-            Submission.Append("            <rrs:location>" & txtLocation.Text & "</rrs:location>" & vbCrLf)
+            Submission.Append("            <rrs:applicationDescription>" & Security.SecurityElement.Escape(txtAppDesc.Text) & "</rrs:applicationDescription>" & vbCrLf)
+            Submission.Append("            <rrs:location>" & Security.SecurityElement.Escape(txtLocation.Text) & "</rrs:location>" & vbCrLf)
             If cmbDistrict.Text.Length < 3 Then
                 MsgBox("Please enter a valid district code")
             Else
@@ -311,19 +317,19 @@ Public Class FTA_Road
                         End If
                         Submission.Append("             <rrs:roadSectionMember>" & vbCrLf)
                         Submission.Append("                 <rrs:RoadSection>" & vbCrLf)
-                        Submission.Append("                     <rrs:roadSectionID>" & CType(line.Cells(1).Value, String).Trim & "</rrs:roadSectionID>" & vbCrLf)
-                        Submission.Append("                     <rrs:roadName>" & CType(line.Cells(0).Value, String).Trim & "</rrs:roadName>" & vbCrLf)
+                        Submission.Append("                     <rrs:roadSectionID>" & Security.SecurityElement.Escape(CType(line.Cells(1).Value, String).Trim) & "</rrs:roadSectionID>" & vbCrLf)
+                        Submission.Append("                     <rrs:roadName>" & Security.SecurityElement.Escape(CType(line.Cells(0).Value, String).Trim) & "</rrs:roadName>" & vbCrLf)
                         Submission.Append("                     <rrs:associatedTenurePermit>" & "None" & "</rrs:associatedTenurePermit>" & vbCrLf)
                         ' Only the first character of the purpose cell is kept. "A    Amend" gives
                         ' "A", while "        Blank" or an empty cell gives an empty element.
                         Submission.Append("                     <rrs:applicationPurpose>" & (CType(line.Cells(2).Value, String) & " ").Substring(0, 1).Trim & "</rrs:applicationPurpose>" & vbCrLf)
-                        Submission.Append(vbCrLf & "                     <rrs:adjudicationComment>" & CType(line.Cells(6).Value, String) & "</rrs:adjudicationComment>" & vbCrLf & vbCrLf)
+                        Submission.Append(vbCrLf & "                     <rrs:adjudicationComment>" & Security.SecurityElement.Escape(CType(line.Cells(6).Value, String)) & "</rrs:adjudicationComment>" & vbCrLf & vbCrLf)
                         ' Start station, end station and amendment type are written only for
                         ' sections whose purpose code is A.
                         If (CType(line.Cells(2).Value, String) & " ").Substring(0, 1).Trim = "A" Then
-                            Submission.Append("                     <rrs:amendmentStartStation>" & CType(line.Cells(4).Value, String) & "</rrs:amendmentStartStation>" & vbCrLf)
-                            Submission.Append("                     <rrs:amendmentEndStation>" & CType(line.Cells(5).Value, String) & "</rrs:amendmentEndStation>" & vbCrLf)
-                            Submission.Append("                     <rrs:amendmentType>" & CType(line.Cells(3).Value, String) & "</rrs:amendmentType>" & vbCrLf)
+                            Submission.Append("                     <rrs:amendmentStartStation>" & Security.SecurityElement.Escape(CType(line.Cells(4).Value, String)) & "</rrs:amendmentStartStation>" & vbCrLf)
+                            Submission.Append("                     <rrs:amendmentEndStation>" & Security.SecurityElement.Escape(CType(line.Cells(5).Value, String)) & "</rrs:amendmentEndStation>" & vbCrLf)
+                            Submission.Append("                     <rrs:amendmentType>" & Security.SecurityElement.Escape(CType(line.Cells(3).Value, String)) & "</rrs:amendmentType>" & vbCrLf)
                         End If
                         Submission.Append("                     <rrs:centreLineOf>" & vbCrLf)
                         ' The text is padded with spaces so Substring(35, 10) cannot run past the
@@ -344,10 +350,9 @@ Public Class FTA_Road
                             Dim x As Integer
                             For x = 0 To sec_feature.Count - 1
                                 ' Points are written as "x,y" separated by spaces, which is the
-                                ' layout btnOpenSub_Click splits on commas and spaces. A value
-                                ' whose text form contains a comma would not read back as the same
-                                ' point.
-                                Submission.Append(" " & sec_feature(x).X.ToString & "," & sec_feature(x).Y.ToString & " ")
+                                ' layout btnOpenSub_Click splits on commas and spaces. The numbers
+                                ' take a decimal point whatever the culture, as GML needs.
+                                Submission.Append(" " & sec_feature(x).X.ToString(Globalization.CultureInfo.InvariantCulture) & "," & sec_feature(x).Y.ToString(Globalization.CultureInfo.InvariantCulture) & " ")
                             Next
                             Submission.Append("                             </gml:coordinates> " & vbCrLf)
                             Submission.Append("                         </gml:LineString>" & vbCrLf)
@@ -372,9 +377,6 @@ Public Class FTA_Road
 
 
     Private Sub btnOpenSub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenSub.Click
-        ' These are cleared before the dialog, so cancelling still leaves the map and grid empty.
-        features.Clear()
-        DataGridView1.Rows.Clear()
         Dim strFilename As String = ""
         Try
             With OpenFileDialog1
@@ -400,22 +402,30 @@ Public Class FTA_Road
         'Load the submission into the ESFSubmission Object
         Dim ESFsubmission As XElement
         Dim strParsing As String
-
-        ' This runs outside the Try above, so a file that fails to load raises from this handler.
-        Dim xdoc As XElement = XElement.Load(strFilename)
-
-        'Setup the namespace stuff.  For parsing, I will just ditch the namespaces completely
-        strParsing = xdoc.Nodes.ElementAtOrDefault(0).ToString
-        strParsing = strParsing.Replace("esf:", "")
-        ESFsubmission = XElement.Parse(strParsing)
-
-
         Dim RRSsubmission As XElement
-        strParsing = xdoc.Nodes.ElementAtOrDefault(1).ToString
-        strParsing = strParsing.Replace("rrs:", "")
-        strParsing = strParsing.Replace("gml:", "")
-        strParsing = strParsing.Replace("mof:", "")
-        RRSsubmission = XElement.Parse(strParsing)
+
+        ' A file that does not load, or is not metadata followed by content, is reported and the
+        ' current linework and grid are kept.
+        Try
+            Dim xdoc As XElement = XElement.Load(strFilename)
+
+            'Setup the namespace stuff.  For parsing, I will just ditch the namespaces completely
+            strParsing = xdoc.Nodes.ElementAtOrDefault(0).ToString
+            strParsing = strParsing.Replace("esf:", "")
+            ESFsubmission = XElement.Parse(strParsing)
+
+
+            strParsing = xdoc.Nodes.ElementAtOrDefault(1).ToString
+            strParsing = strParsing.Replace("rrs:", "")
+            strParsing = strParsing.Replace("gml:", "")
+            strParsing = strParsing.Replace("mof:", "")
+            RRSsubmission = XElement.Parse(strParsing)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Exit Sub
+        End Try
+        features.Clear()
+        DataGridView1.Rows.Clear()
 
         ' A missing element yields Nothing here, which leaves the matching box empty.
         Dim strEmail As String = ESFsubmission.<emailAddress>.Value
@@ -480,12 +490,13 @@ Public Class FTA_Road
                 Dim pos1, pos2 As Integer
                 pos1 = coord_text.IndexOf(",")
                 pos2 = coord_text.IndexOf(",", pos1 + 1)
-                Dim pos3 As Integer = coord_text.IndexOf(" ")
+                Dim pos3 As Integer = coord_text.IndexOf(" ", pos1 + 1)
                 Dim BoolXYZ As Boolean
                 ' The 2D/3D layout is decided once per coordinates element, from its first point.
-                ' If a second comma comes before the first space, each point is read as x,y,z. For
-                ' example, "1,2,3 4,5,6" is 3D and "1,2 3,4" is 2D.
-                If pos3 > pos2 Then BoolXYZ = True Else BoolXYZ = False
+                ' If a second comma comes before the first space after the first comma, each point
+                ' is read as x,y,z. For example, " 1,2,3 4,5,6" and "1,2,3" are 3D, "1,2 3,4" and
+                ' "1,2 " are 2D.
+                If pos2 <> -1 And (pos3 > pos2 Or pos3 = -1) Then BoolXYZ = True Else BoolXYZ = False
                 While BoolContinue
                     Dim line_point As New CommonClasses.PointD
                     If num_commas > coord_text.Length Then
@@ -499,14 +510,14 @@ Public Class FTA_Road
                     If pos1 = -1 Then Exit While
                     strX = coord_text.Substring(num_commas, pos1 - num_commas)
                     num_commas = pos1 + 1
-                    line_point.X = CDbl(strX)
+                    line_point.X = Double.Parse(strX, Globalization.CultureInfo.InvariantCulture)
                     If minX > line_point.X Then minX = line_point.X
                     If maxX < line_point.X Then maxX = line_point.X
                     If BoolXYZ Then
                         pos1 = coord_text.IndexOf(",", num_commas)
                         strX = coord_text.Substring(num_commas, pos1 - num_commas)
                         num_commas = pos1 + 1
-                        line_point.Y = CDbl(strX)
+                        line_point.Y = Double.Parse(strX, Globalization.CultureInfo.InvariantCulture)
                         pos1 = coord_text.IndexOf(" ", num_commas)
                         If pos1 = -1 Then
                             pos1 = coord_text.Length()
@@ -524,7 +535,7 @@ Public Class FTA_Road
                         End If
                         strX = coord_text.Substring(num_commas, pos1 - num_commas)
                         num_commas = pos1 + 1
-                        line_point.Y = CDbl(strX)
+                        line_point.Y = Double.Parse(strX, Globalization.CultureInfo.InvariantCulture)
                     End If
                     If minY > line_point.Y Then minY = line_point.Y
                     If maxY < line_point.Y Then maxY = line_point.Y

@@ -240,6 +240,8 @@ Public Class Form1
                 Next poly_end
 
             Next i
+            Pen_selected.Dispose()
+            Pen_Unselected.Dispose()
 
 
         End If
@@ -414,7 +416,7 @@ Public Class Form1
         ' The "W" is added here to match the fixed label beside the box. Opening a submission
         ' strips it again.
         Submission.Append("            <fta:forestFileID>W" & txtForestFileID.Text & "</fta:forestFileID>" & vbCrLf)
-        Submission.Append("            <fta:applicationDescription>" & txtAppDesc.Text & "</fta:applicationDescription>" & vbCrLf)
+        Submission.Append("            <fta:applicationDescription>" & Security.SecurityElement.Escape(txtAppDesc.Text) & "</fta:applicationDescription>" & vbCrLf)
         Submission.Append("            <fta:district>" & ((cmbDistrict.Text & "   ").Substring(0, 3)).Trim & "</fta:district>" & vbCrLf)
         If cmbAppPurpose.Text.Length = 0 Then
             MsgBox("Please enter a valid Application Purpose code")
@@ -429,7 +431,7 @@ Public Class Form1
             Exit Sub
         End If
         Submission.Append("            <fta:cuttingPermitID>" & txtCPID.Text & "</fta:cuttingPermitID>" & vbCrLf)
-        Submission.Append("            <fta:location>" & txtLocation.Text & "</fta:location>" & vbCrLf)
+        Submission.Append("            <fta:location>" & Security.SecurityElement.Escape(txtLocation.Text) & "</fta:location>" & vbCrLf)
         If cmbMarkInst.Text.Length = 0 Then
             MsgBox("Please enter a valid Marking Instrument Code")
             Exit Sub
@@ -511,7 +513,7 @@ Public Class Form1
             Else
                 Submission.Append("                  <fta:applicationPurpose>" & ((CStr(gvr.Cells(1).Value) & " ").Substring(0, 1)).Trim & "</fta:applicationPurpose>" & vbCrLf)
             End If
-            Submission.Append("                  <fta:blockDescription>" & CStr(gvr.Cells(2).Value) & "</fta:blockDescription>" & vbCrLf)
+            Submission.Append("                  <fta:blockDescription>" & Security.SecurityElement.Escape(CStr(gvr.Cells(2).Value)) & "</fta:blockDescription>" & vbCrLf)
 
             ' An amendment reason is required only when the block purpose starts with A. When a
             ' reason is present, it is written for New blocks too.
@@ -570,7 +572,7 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Handling this event stops the grid's default error dialog. The current cell is set to New
+    ''' Handling this event stops the grid's default error dialog. The cell in error is set to New
     ''' instead.
     ''' </summary>
     Private Sub DataGridView1_DataError(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewDataErrorEventArgs) Handles DataGridView1.DataError
@@ -578,7 +580,7 @@ Public Class Form1
         ' this is a hack.  For southern coast there is an invalid value used for this field.
         ' it will likely come up with more subs in the future.  No need to throw an expection error, just declare cutblock as new
         MsgBox("This submission contained an invalid value for CutBlock Application Purpose.  It has been set to New")
-        Me.DataGridView1.CurrentCell.Value = "New"
+        Me.DataGridView1.Rows(e.RowIndex).Cells(e.ColumnIndex).Value = "New"
 
     End Sub
 
@@ -595,10 +597,6 @@ Public Class Form1
         Dim temp_minY As Double
         Dim temp_maxX As Double
         Dim temp_maxY As Double
-
-        ' The list is emptied before the dialog opens, so a cancelled or failed open leaves no
-        ' polygons while the grid keeps its rows.
-        polygons.Clear()
 
         Try
             With OpenFileDialog1
@@ -629,28 +627,36 @@ Public Class Form1
         temp_maxY = -999999999999.0
 
         Dim xFile As System.Xml.Linq.XElement
-        xFile = System.Xml.Linq.XElement.Load(ShapeFileName)
-
-
         Dim strTemp As String
         Dim strTemp2 As String
-        ' The first child node is taken as the metadata and the second as the content, so the file
-        ' must list them in that order. Prefixes are cut out of the text so the names below match
-        ' without a namespace. The xmlns declarations keep their names, since "xmlns:esf" does not
-        ' contain "esf:".
-        strTemp = xFile.Nodes()(0).ToString
-        strTemp2 = strTemp.Replace("esf:", "")
-        'read the meta data from this file
         Dim xElemMetaData As System.Xml.Linq.XElement
-        xElemMetaData = System.Xml.Linq.XElement.Parse(strTemp2)
-
-        'and the submission content
-        strTemp = xFile.Nodes()(1).ToString
-        strTemp2 = strTemp.Replace("fta:", "")
-        strTemp2 = strTemp2.Replace("gml:", "")
-
         Dim xElemContent As System.Xml.Linq.XElement
-        xElemContent = System.Xml.Linq.XElement.Parse(strTemp2)
+        ' A file that does not load, or is not laid out as below, is reported and the blocks
+        ' already loaded are kept.
+        Try
+            xFile = System.Xml.Linq.XElement.Load(ShapeFileName)
+
+
+            ' The first child node is taken as the metadata and the second as the content, so the
+            ' file must list them in that order. Prefixes are cut out of the text so the names
+            ' below match without a namespace. The xmlns declarations keep their names, since
+            ' "xmlns:esf" does not contain "esf:".
+            strTemp = xFile.Nodes()(0).ToString
+            strTemp2 = strTemp.Replace("esf:", "")
+            'read the meta data from this file
+            xElemMetaData = System.Xml.Linq.XElement.Parse(strTemp2)
+
+            'and the submission content
+            strTemp = xFile.Nodes()(1).ToString
+            strTemp2 = strTemp.Replace("fta:", "")
+            strTemp2 = strTemp2.Replace("gml:", "")
+
+            xElemContent = System.Xml.Linq.XElement.Parse(strTemp2)
+        Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Exit Sub
+        End Try
+        polygons.Clear()
 
         Dim strEMail As String
         Dim strPhone As String
@@ -693,8 +699,8 @@ Public Class Form1
         strCruiseBasedIndicator = xElemContent.Descendants("HarvestApplicationWithCP").Elements("cruiseBasedIndicator").Value
         strCrownGrantedIndicator = xElemContent.Descendants("HarvestApplicationWithCP").Elements("crownGrantedIndicator").Value
 
-        ' strip the "mailto:" prefix
-        txtEmail.Text = strEMail.Substring(7, strEMail.Length - 7)
+        ' strip the "mailto:" prefix; a missing or shorter address gives an empty box
+        txtEmail.Text = Mid(strEMail, 8)
         txtPhone.Text = strPhone
         cmbDistrict.Text = strDistricCode
         txtClient.Text = strClientCode
@@ -989,14 +995,15 @@ Public Class Form1
                 iLoc = strCoords.IndexOf(",")
                 ' Get the location of the second comma to compare against the space location.
                 iLoc = strCoords.IndexOf(",", iLoc + 1)
-                iLocSpace = strCoords.IndexOf(" ")
+                iLocSpace = strCoords.IndexOf(" ", strCoords.IndexOf(",") + 1)
 
-                ' Tuples are read as "x,y,z" when the second comma comes before the first space,
-                ' and as "x,y" otherwise. For "1,2,0 3,4,0" the second comma is at 3 and the space
-                ' at 5, so the string is read as triplets. For "1,2 3,4" the second comma is at 5
-                ' and the space at 3, so it is read as pairs. A single pair with no space gives -1
-                ' and is read as pairs.
-                If iLocSpace > iLoc Then
+                ' Tuples are read as "x,y,z" when the second comma comes before the first space
+                ' after the first comma, and as "x,y" otherwise. For "  1,2,0 3,4,0" the second
+                ' comma is at 5 and the space at 7, so the string is read as triplets. For "1,2 3,4"
+                ' the second comma is at 5 and the space at 3, so it is read as pairs. A single pair
+                ' has no second comma and is read as pairs; a single triplet has no space after it
+                ' and is read as a triplet.
+                If iLoc <> -1 And (iLocSpace > iLoc Or iLocSpace = -1) Then
                     blnOrderOK = True
                 Else
                     blnOrderOK = False
@@ -1018,7 +1025,7 @@ Public Class Form1
                     strTmp = strCoords.Substring(idx, iLoc - idx)
                     idx = iLoc + 1
 
-                    newPt.X = CDbl(strTmp)
+                    newPt.X = Double.Parse(strTmp, Globalization.CultureInfo.InvariantCulture)
 
                     If temp_minX > newPt.X Then temp_minX = newPt.X
                     If temp_MaxX < newPt.X Then temp_MaxX = newPt.X
@@ -1031,7 +1038,7 @@ Public Class Form1
                         ' Increment the index to skip over the comma that follows the y value.
                         idx = iLoc + 1
 
-                        newPt.Y = CDbl(strTmp)
+                        newPt.Y = Double.Parse(strTmp, Globalization.CultureInfo.InvariantCulture)
 
                         ' The third value runs up to the next space.
                         iLoc = strCoords.IndexOf(" ", idx)
@@ -1055,7 +1062,7 @@ Public Class Form1
                         strTmp = strCoords.Substring(idx, iLoc - idx)
                         idx = iLoc + 1
 
-                        newPt.Y = CDbl(strTmp)
+                        newPt.Y = Double.Parse(strTmp, Globalization.CultureInfo.InvariantCulture)
                     End If
                     ' Only a point equal to the one just kept is dropped. ptPrevious starts at
                     ' 0,0, so a first point lying exactly at the origin is dropped too.

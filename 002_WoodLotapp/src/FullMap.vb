@@ -46,8 +46,8 @@ Public Class FullMap
         Project_2_LL(proj, MapEdit.map_minY, MapEdit.map_minX, lat_pt, lon_pt)
         Project_2_LL(proj, MapEdit.map_maxY, MapEdit.map_maxX, lat_max, lon_max)
 
-        b.Append("        var TopLeftLatLong = new VELatLong(" & lat_max.ToString & "," & lon_pt.ToString & ");" & vbCrLf)
-        b.Append("        var BottomRightLatLong = new VELatLong(" & lat_pt.ToString & "," & lon_max.ToString & ");" & vbCrLf)
+        b.Append("        var TopLeftLatLong = new VELatLong(" & lat_max.ToString(Globalization.CultureInfo.InvariantCulture) & "," & lon_pt.ToString(Globalization.CultureInfo.InvariantCulture) & ");" & vbCrLf)
+        b.Append("        var BottomRightLatLong = new VELatLong(" & lat_pt.ToString(Globalization.CultureInfo.InvariantCulture) & "," & lon_max.ToString(Globalization.CultureInfo.InvariantCulture) & ");" & vbCrLf)
         b.Append("        var initView = new VELatLongRectangle(TopLeftLatLong, BottomRightLatLong);" & vbCrLf)
         b.Append("        map.SetMapView(initView);" & vbCrLf)
 
@@ -65,9 +65,8 @@ Public Class FullMap
                     y = pts(i_pt).Y
                     Project_2_LL(proj, y, x, lat_pt, lon_pt)
 
-                    ' Double.ToString uses the current culture, so the script only parses where
-                    ' the decimal separator is '.'.
-                    b.Append("                new VELatLong(" & lat_pt.ToString & "," & lon_pt.ToString & "),")
+                    ' The numbers take a decimal point whatever the culture, as the script needs.
+                    b.Append("                new VELatLong(" & lat_pt.ToString(Globalization.CultureInfo.InvariantCulture) & "," & lon_pt.ToString(Globalization.CultureInfo.InvariantCulture) & "),")
                 Next
 
                 ' An empty point list throws here, since pts(0) is read even when the loop never
@@ -76,7 +75,7 @@ Public Class FullMap
                 y = pts(i_pt).Y
                 Project_2_LL(proj, y, x, lat_pt, lon_pt)
 
-                b.Append("                new VELatLong(" & lat_pt.ToString & "," & lon_pt.ToString & ")]);" & vbCrLf)
+                b.Append("                new VELatLong(" & lat_pt.ToString(Globalization.CultureInfo.InvariantCulture) & "," & lon_pt.ToString(Globalization.CultureInfo.InvariantCulture) & ")]);" & vbCrLf)
                 b.Append("        shape.SetTitle('Polygon: " & i_polygon.ToString & "'); " & vbCrLf)
                 b.Append("        shape.SetDescription('This is shape '); " & vbCrLf)
                 b.Append("        map.AddShape(shape);     " & vbCrLf)
@@ -96,12 +95,12 @@ Public Class FullMap
                     y = pts(i_pt).Y
                     Project_2_LL(proj, y, x, lat_pt, lon_pt)
 
-                    b.Append("                new VELatLong(" & lat_pt.ToString & "," & lon_pt.ToString & "),")
+                    b.Append("                new VELatLong(" & lat_pt.ToString(Globalization.CultureInfo.InvariantCulture) & "," & lon_pt.ToString(Globalization.CultureInfo.InvariantCulture) & "),")
                 Next
                 x = pts(i_pt).X
                 y = pts(i_pt).Y
                 Project_2_LL(proj, y, x, lat_pt, lon_pt)
-                b.Append("                new VELatLong(" & lat_pt.ToString & "," & lon_pt.ToString & ")]);" & vbCrLf)
+                b.Append("                new VELatLong(" & lat_pt.ToString(Globalization.CultureInfo.InvariantCulture) & "," & lon_pt.ToString(Globalization.CultureInfo.InvariantCulture) & ")]);" & vbCrLf)
                 b.Append("        shape.SetTitle('Road: " & i_polygon.ToString & "'); " & vbCrLf)
                 b.Append("        shape.SetDescription('This is shape " & i_polygon.ToString & "'); " & vbCrLf)
                 b.Append("        map.AddShape(shape);     " & vbCrLf)

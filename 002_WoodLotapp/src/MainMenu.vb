@@ -246,7 +246,7 @@ Public Class MainMenu
             Dim ob As List(Of PointD) = outer.Item(j)
             submission.Append("                                      ")
             For i = 0 To ob.Count - 1
-                submission.Append(" " + ob.Item(i).X.ToString + "," + ob.Item(i).Y.ToString + " ")
+                submission.Append(" " + ob.Item(i).X.ToString(Globalization.CultureInfo.InvariantCulture) + "," + ob.Item(i).Y.ToString(Globalization.CultureInfo.InvariantCulture) + " ")
             Next
             submission.Append(vbCrLf)
             submission.Append("                                    </gml:coordinates>" & vbCrLf)
@@ -272,7 +272,7 @@ Public Class MainMenu
                         ob = hole.Item(i)
                         submission.Append("                                      ")
                         For k = 0 To ob.Count - 1
-                            submission.Append(" " + ob.Item(k).X.ToString + "," + ob.Item(k).Y.ToString + " ")
+                            submission.Append(" " + ob.Item(k).X.ToString(Globalization.CultureInfo.InvariantCulture) + "," + ob.Item(k).Y.ToString(Globalization.CultureInfo.InvariantCulture) + " ")
                         Next
                         submission.Append(vbCrLf)
                         submission.Append("                                    </gml:coordinates>" & vbCrLf)

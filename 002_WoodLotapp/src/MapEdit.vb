@@ -83,7 +83,7 @@ Public Class MapEdit
         MainMenu.Project_2_Albers(Form1.cmbProjection.Text.Substring(40, 5).Trim, map_maxX, map_maxY, lat_max, long_max)
         ' Extent format is "latmin,longmin , latmax,longmax", built from the two projected
         ' corners.
-        MainMenu.mapdata_BB = lat_min.ToString & "," & long_min.ToString & " , " & lat_max.ToString & "," & long_max.ToString
+        MainMenu.mapdata_BB = lat_min.ToString(Globalization.CultureInfo.InvariantCulture) & "," & long_min.ToString(Globalization.CultureInfo.InvariantCulture) & " , " & lat_max.ToString(Globalization.CultureInfo.InvariantCulture) & "," & long_max.ToString(Globalization.CultureInfo.InvariantCulture)
         Dim lat As Double
         Dim lng As Double
         Dim gmlAll As New System.Text.StringBuilder

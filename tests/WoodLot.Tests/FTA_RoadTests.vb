@@ -36,18 +36,20 @@ Public Class FTA_RoadTests
         Dim first As String = Nothing
         Opened(Of FTA_Road)(Forms.MainMenu.btnFTA_Road, Sub(f)
                    LoadRoads(f)
+                   f.features(1)(0).X = 500300.5
                    f.cmbProjection.Text = "NAD83 / UTM zone 10N               EPSG:26910"
                    f.txtEmail.Text = "roads@example.com"
+                   f.txtAppDesc.Text = "Spur <2> & landing"
                    f.cmbDistrict.Text = ""
                    Assert.Equal({"Please enter a valid district code"}, Answer(Sub() Click(f.btnGenerate), OK))
                    f.cmbDistrict.Text = "DCK                Chilliwack Natural Resource District"
                    f.cmbAppPurpose.Text = "N       New"
                    For r As Integer = 0 To 1
-                       Type(f.DataGridView1, r, 0, "Road " & r)
+                       Type(f.DataGridView1, r, 0, "Road & " & r)
                        Type(f.DataGridView1, r, 1, "S" & r)
                        Type(f.DataGridView1, r, 2, "N    New")
                    Next
-                   first = Preview(f.btnGenerate, path)
+                   InCommaCulture(Sub() first = Preview(f.btnGenerate, path))
                End Sub)
         Dim doc = XDocument.Load(path)
         Dim gml As XNamespace = "http://www.opengis.net/gml"
@@ -57,10 +59,12 @@ Public Class FTA_RoadTests
         Assert.Contains("500200,5450100", doc.Descendants(gml + "coordinates").First.Value)
 
         Opened(Of FTA_Road)(Forms.MainMenu.btnFTA_Road, Sub(f)
-                   Answer(Sub() Click(f.btnOpenSub), FileName(path))
+                   InCommaCulture(Sub() Answer(Sub() Click(f.btnOpenSub), FileName(path)))
                    Assert.Equal("roads@example.com", f.txtEmail.Text)
+                   Assert.Equal("Spur <2> & landing", f.txtAppDesc.Text)
                    Assert.Equal(2, f.features.Count)
-                   Assert.Equal("Road 1", f.DataGridView1.Rows(1).Cells(0).Value)
+                   Assert.Equal(500300.5, f.features(1)(0).X)
+                   Assert.Equal("Road & 1", f.DataGridView1.Rows(1).Cells(0).Value)
                    Assert.Equal("N    New", f.DataGridView1.Rows(1).Cells(2).Value)
                    f.cmbAppPurpose.Text = "N       New"
                    Assert.Equal(first, Preview(f.btnGenerate))
@@ -70,6 +74,31 @@ Public Class FTA_RoadTests
                                                                               Assert.Equal(500200.0, m.SpatialViewer1.map_center.X)
                                                                               Click(m.btnCancel)
                                                                           End Sub))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Open_Submission_keeps_the_work_when_cancelled_or_unreadable_and_reads_each_point_layout()
+        Dim bad = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N") & ".xml")
+        IO.File.WriteAllText(bad, "<not xml")
+        Dim sections = IO.Path.Combine(IO.Path.GetTempPath, Guid.NewGuid.ToString("N") & ".xml")
+        IO.File.WriteAllText(sections, "<esf:ESFSubmission xmlns:esf=""e"" xmlns:rrs=""r"" xmlns:gml=""g""><esf:submissionMetadata/><esf:submissionContent>" &
+                             "<rrs:RoadSection><gml:coordinates>  1,2,3 4,5,6</gml:coordinates></rrs:RoadSection>" &
+                             "<rrs:RoadSection><gml:coordinates>7,8 </gml:coordinates></rrs:RoadSection></esf:submissionContent></esf:ESFSubmission>")
+        Opened(Of FTA_Road)(Forms.MainMenu.btnFTA_Road, Sub(f)
+                   LoadRoads(f)
+                   Type(f.DataGridView1, 0, 0, "Road 0")
+                   Answer(Sub() Click(f.btnZoom), InWindow(Of RoadMapEdit)(Sub(m) Click(m.btnCancel)))
+                   Answer(Sub() Click(f.btnOpenSub), Sub(d) d.DialogResult = DialogResult.Cancel)
+                   Assert.Single(Answer(Sub() Click(f.btnOpenSub), FileName(bad), OK))
+                   Assert.Equal(2, f.features.Count)
+                   Assert.Equal("Road 0", f.DataGridView1.Rows(0).Cells(0).Value)
+
+                   Answer(Sub() Click(f.btnOpenSub), FileName(sections))
+                   Assert.Equal({1.0, 2.0, 4.0, 5.0, 7.0, 8.0}, f.features.SelectMany(Function(section) section).SelectMany(Function(p) {p.X, p.Y}))
+                   Using bmp As New Bitmap(f.PictureBox1.Width, f.PictureBox1.Height), g = Graphics.FromImage(bmp)
+                       Raise(f.PictureBox1, "OnPaint", New PaintEventArgs(g, New Rectangle(Point.Empty, bmp.Size)))
+                   End Using
                End Sub)
     End Sub
 

@@ -68,7 +68,11 @@ Public Class Form1Tests
         Opened(Of Form1)(Forms.MainMenu.btnFTA_CP, Sub(f)
                     LoadBlocks(f)
                     FillHeader(f)
-                    first = Preview(f.btnGenerate, path)
+                    f.polygons(1)(0).X = 1200200.5
+                    f.polygons(1)(3).X = 1200200.5
+                    f.txtAppDesc.Text = "Cut <2> & haul"
+                    Type(f.DataGridView1, 0, 2, "Block & spur")
+                    InCommaCulture(Sub() first = Preview(f.btnGenerate, path))
                 End Sub)
         Dim doc = XDocument.Load(path)
         Assert.Equal(first.Replace(vbCr, ""), IO.File.ReadAllText(path).Replace(vbCr, ""))
@@ -82,8 +86,11 @@ Public Class Form1Tests
         Opened(Of Form1)(Forms.MainMenu.btnFTA_CP, Sub(f)
                     f.txtEmail.Text = ""
                     f.DataGridView1.Rows.Clear()
-                    Answer(Sub() Click(f.btnOpenSub), FileName(path))
+                    InCommaCulture(Sub() Answer(Sub() Click(f.btnOpenSub), FileName(path)))
                     Assert.Equal("planner@example.com", f.txtEmail.Text)
+                    Assert.Equal("Cut <2> & haul", f.txtAppDesc.Text)
+                    Assert.Equal("Block & spur", f.DataGridView1.Rows(0).Cells(2).Value)
+                    Assert.Equal(1200200.5, f.polygons(1)(0).X)
                     Assert.Equal("1234", f.txtForestFileID.Text)
                     Assert.Equal(2, f.polygons.Count)
                     Assert.Equal(10, f.polygons(0).Count)
@@ -92,6 +99,22 @@ Public Class Form1Tests
                     Assert.Equal(first, Preview(f.btnGenerate))
                     f.txtLocation.Text = "Elsewhere"
                     Assert.Contains("<fta:location>Elsewhere</fta:location>", Preview(f.btnGenerate))
+                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_cancelled_open_keeps_the_blocks_and_an_invalid_block_purpose_becomes_New()
+        Opened(Of Form1)(Forms.MainMenu.btnFTA_CP, Sub(f)
+                    LoadBlocks(f)
+                    FillHeader(f)
+                    Answer(Sub() Click(f.btnOpenSub), Sub(d) d.DialogResult = DialogResult.Cancel)
+                    Assert.Equal(2, f.polygons.Count)
+                    f.DataGridView1.CurrentCell = f.DataGridView1.Rows(0).Cells(0)
+                    f.DataGridView1.Rows(1).Cells(1).Value = "Bogus"
+                    Dim raiseError = GetType(DataGridView).GetMethod("OnDataError", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                    Dim args As New DataGridViewDataErrorEventArgs(New FormatException, 1, 1, DataGridViewDataErrorContexts.Formatting)
+                    Assert.Single(Answer(Sub() raiseError.Invoke(f.DataGridView1, {True, args})))
+                    Assert.Equal({"B0", "New"}, {f.DataGridView1.Rows(0).Cells(0).Value, f.DataGridView1.Rows(1).Cells(1).Value})
                 End Sub)
     End Sub
 

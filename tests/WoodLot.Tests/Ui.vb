@@ -147,6 +147,19 @@ Module Ui
     End Function
 
     ''' <summary>
+    ''' Runs action under a culture that writes decimal commas, as a user's machine may.
+    ''' </summary>
+    Public Sub InCommaCulture(ByVal action As Action)
+        Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            action()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
+    End Sub
+
+    ''' <summary>
     ''' Leaves a text box holding value, as the user does, and returns the colour its check gives.
     ''' </summary>
     Public Function Leaving(ByVal box As TextBox, ByVal value As String) As Color
