@@ -65,14 +65,14 @@ Partial Public Class RESULTS
         End If
         Submission.Append("            <rst:clientLocationCode>" & txtClientLoc.Text & "</rst:clientLocationCode>" & vbCrLf)
 
-        Submission.Append("            <rst:licenseeContact>" & txtClientContact.Text & "</rst:licenseeContact>" & vbCrLf)
+        Submission.Append("            <rst:licenseeContact>" & Security.SecurityElement.Escape(txtClientContact.Text) & "</rst:licenseeContact>" & vbCrLf)
         Submission.Append("            <rst:telephoneNumber>" & txtPhone.Text.Trim & "</rst:telephoneNumber>" & vbCrLf)
         Submission.Append("            <rst:emailAddress>mailto:" & txtEmail.Text.Trim & "</rst:emailAddress>" & vbCrLf)
         Submission.Append("            <rst:batchReferenceDate>" & txtSubDate.Text.Trim & "</rst:batchReferenceDate>" & vbCrLf)
         Dim validateIndicator As String = "false"
         If cmbValidate.Text.Substring(29, 1) = "T" Then validateIndicator = "true"
         ' ---- added dec 7/2011
-        Submission.Append("            <rst:validationIndicator>false</rst:validationIndicator>" & vbCrLf)
+        Submission.Append("            <rst:validationIndicator>" & validateIndicator & "</rst:validationIndicator>" & vbCrLf)
         Submission.Append("         </rst:SubmissionMetadata>" & vbCrLf)
         Submission.Append("      </rst:submissionMetadataProperty>" & vbCrLf)
         Submission.Append("      <rst:submissionItem>" & vbCrLf)
@@ -259,10 +259,11 @@ Partial Public Class RESULTS
                 If OpeningAttribute.GrossArea.Trim <> "" Or cmbActionCode.Text.Substring(0, 1) = "I" Then
                     Submission.Append("                  <rst:openingGrossArea>" & OpeningAttribute.GrossArea.Trim & "</rst:openingGrossArea>" & vbCrLf)
                 End If
-                If OpeningAttribute.MaxPermAccess.Trim <> "" Or cmbActionCode.Text.Substring(0, 1) = "I" Then
+                If OpeningAttribute.MaxPermAccess.Trim <> "" Then
                     Submission.Append("                  <rst:maximumAllowablePermanentAccessPercentage>" & OpeningAttribute.MaxPermAccess.Trim & "</rst:maximumAllowablePermanentAccessPercentage>" & vbCrLf)
                 End If
                 ' ----- Special case.  Need to write a blank with maximum permanent access = 0 if it is closing out an opening and frst element is NULL
+                ' A new opening with it blank gets the same single 0.
                 If OpeningAttribute.MaxPermAccess.Trim = "" Then Submission.Append("                  <rst:maximumAllowablePermanentAccessPercentage>0</rst:maximumAllowablePermanentAccessPercentage>" & vbCrLf)
             Catch
                 MsgBox("you have an error in field:" & Fieldcontext)
@@ -296,7 +297,7 @@ Partial Public Class RESULTS
             Try
                 Fieldcontext = "Opening Tab at field: Opening Location Name"
                 If OpeningAttribute.OpeningLocationName.Trim <> "" Or cmbActionCode.Text.Substring(0, 1) = "I" Then
-                    Submission.Append("                  <rst:openingLocationName>" & OpeningAttribute.OpeningLocationName.Trim & "</rst:openingLocationName>" & vbCrLf)
+                    Submission.Append("                  <rst:openingLocationName>" & Security.SecurityElement.Escape(OpeningAttribute.OpeningLocationName.Trim) & "</rst:openingLocationName>" & vbCrLf)
                 End If
             Catch
                 MsgBox("you have an error in field:" & Fieldcontext)
@@ -346,7 +347,7 @@ Partial Public Class RESULTS
             End Try
         Else
             ' *****************NO OPENING ATTRIBUTES SO WE SHOULD BE CLOSING IT OUT.    IS ACTION CODE IS D ?
-            If cmbActionCode.Text.Substring(0, 1) = "I" Then MsgBox("Warning!!! you are doing a new opening but have no opening attributes.")
+            If (cmbActionCode.Text & " ").Substring(0, 1) = "I" Then MsgBox("Warning!!! you are doing a new opening but have no opening attributes.")
         End If
         Submission.Append("<!-- *************************************************************-->" & vbCrLf)
         Submission.Append("<!-- ****************End of Opening Information*******************-->" & vbCrLf)
@@ -624,8 +625,8 @@ Partial Public Class RESULTS
                     Try
                         Fieldcontext = "Forest Cover Tab at field: Site Index"
                         If ForestCover = True Then    'added because not required for NSR or NAR
-                            Submission.Append("                  <rst:siteIndex>" & (FClist(I).SiteIndex + "            ").Substring(0, FClist(I).SiteIndex.Trim.Length).Trim & "</rst:siteIndex>" & vbCrLf)
-                            If (FClist(I).SiteIndex + "            ").Substring(0, FClist(I).SiteIndex.Trim.Length).Trim = "" Then MsgBox("WARNING: Site Index is null for a forested polygon")
+                            Submission.Append("                  <rst:siteIndex>" & (FClist(I).SiteIndex.Trim + "            ").Substring(0, FClist(I).SiteIndex.Trim.Length).Trim & "</rst:siteIndex>" & vbCrLf)
+                            If (FClist(I).SiteIndex.Trim + "            ").Substring(0, FClist(I).SiteIndex.Trim.Length).Trim = "" Then MsgBox("WARNING: Site Index is null for a forested polygon")
                         End If
                     Catch
                         MsgBox("you have an error in field:" & Fieldcontext)

@@ -106,7 +106,8 @@ Partial Public Class RESULTS
         validationIndicator = xel.Descendants("SubmissionMetadata").Elements("validationIndicator").Value
 
         ' Load form 
-        txtEmail.Text = emailaddress.Substring(7, emailaddress.Length - 7)
+        ' Drops the "mailto:" prefix; a missing or shorter address gives an empty box.
+        txtEmail.Text = Mid(emailaddress, 8)
         txtPhone.Text = telephoneNumber
         cmbDistrict.Text = distriictCode
         txtClient.Text = clientCode

@@ -192,7 +192,9 @@ Partial Public Class RESULTS
                         End If
                     Next i
                 Next k
+                pen2.Dispose()
             End If
+            pen1.Dispose()
         Next m
     End Sub
     Private Sub RESULTS_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

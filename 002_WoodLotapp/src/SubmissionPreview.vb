@@ -16,7 +16,7 @@ Public Class SubmissionPreview
         Dim myStream As System.IO.Stream
         Dim saveFileDialog1 As New System.Windows.Forms.SaveFileDialog()
 
-        saveFileDialog1.Filter = "XML files (*.xml)|*.txt|All files (*.*)|*.*"
+        saveFileDialog1.Filter = "XML files (*.xml)|*.xml|All files (*.*)|*.*"
         ' FilterIndex is 1-based, so 2 selects the All files entry.
         saveFileDialog1.FilterIndex = 2
         saveFileDialog1.RestoreDirectory = True

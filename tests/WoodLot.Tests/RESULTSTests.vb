@@ -186,6 +186,33 @@ Public Class RESULTSTests
     End Sub
 
     <Fact>
+    Public Sub Generate_writes_the_chosen_validation_one_access_percentage_and_text_as_typed()
+        Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
+                      Click(f.btnOpeningNoSpatial)
+                      SelectNode(f, f.Tree.Nodes(0).Nodes("Opening"))
+                      Edit(f.txtLocationName, "Creek & <Bend>")
+                      Edit(f.txtMaxPermAccess, "")
+                      MoveFocus(f.btnGenerate)
+                      f.cmbActionCode.Text = "I"
+                      f.txtClientContact.Text = "Lee & Co"
+                      f.cmbValidate.SelectedIndex = 0
+                      f.cmbProjection.Text = "NAD83 BC Albers                    EPSG:42102"
+                      Dim doc = XDocument.Parse(Preview(f.btnGenerate))
+                      Dim values = Function(name As String) doc.Descendants(XName.Get(name, "http://www.for.gov.bc.ca/schema/results")).Select(Function(e) e.Value)
+                      Assert.Equal({"true"}, values("validationIndicator"))
+                      Assert.Equal({"0"}, values("maximumAllowablePermanentAccessPercentage"))
+                      Assert.Equal({"Creek & <Bend>"}, values("openingLocationName"))
+                      Assert.Equal({"Lee & Co"}, values("licenseeContact"))
+                  End Sub)
+
+        Dim withoutOpening As New RESULTS
+        withoutOpening.Show()
+        withoutOpening.cmbActionCode.Text = ""
+        Assert.Contains("<rst:Opening>", Preview(withoutOpening.btnGenerate))
+        withoutOpening.Close()
+    End Sub
+
+    <Fact>
     Public Sub Selecting_a_node_highlights_its_polygon()
         Opened(Of RESULTS)(Forms.MainMenu.btnRsltOpn, Sub(f)
                       LoadSpatial(f.btnLoadSU, West, East)
