@@ -32,10 +32,10 @@ Public Class Project
     ''' must follow what it reads. Shared fields are initialised in declaration order, so a
     ''' field read before its own initialiser has run is still 0.
     ''' </summary>
-    Private Shared PI As Double = 3.141592653589793
-    Private Shared FOURTHPI As Double = Project.PI / 4
-    Private Shared deg2rad As Double = Project.PI / 180
-    Private Shared rad2deg As Double = 180 / Project.PI
+    Private Shared PI As Double = Math.PI
+    Private Shared FOURTHPI As Double = PI / 4
+    Private Shared deg2rad As Double = PI / 180
+    Private Shared rad2deg As Double = 180 / PI
 
     ' ellipsoid
     Private Shared Radious_A As Double = 6378137
@@ -60,12 +60,12 @@ Public Class Project
     ''' standard parallels phi1 and phi2 in radians. Each line reads the one before it, so their
     ''' order must not change.
     ''' </summary>
-    Private Shared A_n As Double = (Project.albersM(Project.phi1) * Project.albersM(Project.phi1) - Project.albersM(Project.phi2) * Project.albersM(Project.phi2)) / (Project.albersQ(Project.phi2) - Project.albersQ(Project.phi1))
-    Private Shared A_C As Double = Project.albersM(Project.phi1) * Project.albersM(Project.phi1) + Project.A_n * Project.albersQ(Project.phi1)
-    Private Shared A_p0 As Double = Project.Radious_A * Math.Sqrt(Project.A_C - Project.A_n * Project.albersQ(Project.phi0)) / Project.A_n
+    Private Shared A_n As Double = (albersM(phi1) * albersM(phi1) - albersM(phi2) * albersM(phi2)) / (albersQ(phi2) - albersQ(phi1))
+    Private Shared A_C As Double = albersM(phi1) * albersM(phi1) + A_n * albersQ(phi1)
+    Private Shared A_p0 As Double = Radious_A * Math.Sqrt(A_C - A_n * albersQ(phi0)) / A_n
 
     ' common constants
-    Private Shared TWO_PI As Double = 6.283185307179586
+    Private Shared TWO_PI As Double = 2 * Math.PI
     ''' <summary>
     ''' Below this, Albers2LL and phi1z treat the eccentricity as zero and use the spherical
     ''' formulas.
@@ -80,32 +80,32 @@ Public Class Project
         ' 0, and those values are projected as given.
         Dim lat As Double = 0
         Dim lon As Double = 0
-        Project.Albers2LL(AlbersX, AlbersY, lat, lon)
-        Project.LL2SphericalMercator(lat, lon, x, y)
+        Albers2LL(AlbersX, AlbersY, lat, lon)
+        LL2SphericalMercator(lat, lon, x, y)
     End Sub
 
     ' pg. 51
     Public Overloads Shared Sub SphericalMercator2Albers(ByVal MercatorX As Double, ByVal MercatorY As Double, ByRef x As Double, ByRef y As Double)
         Dim lat As Double = 0
         Dim lon As Double = 0
-        Project.SphericalMercator2LL(MercatorX, MercatorY, lat, lon)
-        Project.LL2Albers(lat, lon, x, y)
+        SphericalMercator2LL(MercatorX, MercatorY, lat, lon)
+        LL2Albers(lat, lon, x, y)
     End Sub
 
     ' pg. 51
     Public Overloads Shared Sub Albers2Mercator(ByVal AlbersX As Double, ByVal AlbersY As Double, ByRef x As Double, ByRef y As Double)
         Dim lat As Double = 0
         Dim lon As Double = 0
-        Project.Albers2LL(AlbersX, AlbersY, lat, lon)
-        Project.LL2Mercator(lat, lon, x, y)
+        Albers2LL(AlbersX, AlbersY, lat, lon)
+        LL2Mercator(lat, lon, x, y)
     End Sub
 
     ' pg. 51
     Public Overloads Shared Sub Mercator2Albers(ByVal MercatorX As Double, ByVal MercatorY As Double, ByRef x As Double, ByRef y As Double)
         Dim lat As Double = 0
         Dim lon As Double = 0
-        Project.Mercator2LL(MercatorX, MercatorY, lat, lon)
-        Project.LL2Albers(lat, lon, x, y)
+        Mercator2LL(MercatorX, MercatorY, lat, lon)
+        LL2Albers(lat, lon, x, y)
     End Sub
 
     '' pg. 48
@@ -271,7 +271,7 @@ Public Class Project
 
             Else
                 If ql >= 0 Then
-                    lat = Project.PI * 0.5
+                    lat = PI * 0.5
                 Else
                     lat = -0.5 * PI
 
@@ -309,10 +309,10 @@ Public Class Project
         Dim q As Double = albersQ(lat)
         ' theta = n·(λ - L0). rho follows from q of the latitude, and x and y come from rho
         ' and theta exactly as Albers2LL reverses them.
-        Dim tehta As Double = A_n * (lon - L0)
-        rho = Project.Radious_A * Math.Sqrt(A_C - A_n * q) / A_n
-        x = rho * Math.Sin(tehta) + X0
-        y = Project.A_p0 - rho * Math.Cos(tehta) + Y0
+        Dim theta As Double = A_n * (lon - L0)
+        rho = Radious_A * Math.Sqrt(A_C - A_n * q) / A_n
+        x = rho * Math.Sin(theta) + X0
+        y = A_p0 - rho * Math.Cos(theta) + Y0
 
     End Sub
 
@@ -326,17 +326,17 @@ Public Class Project
         Dim LongTempRad As Double
         Dim MerdianDeg As Double = 0
         Dim eccentricitySquaredPrime As Double = 0
-        Dim N As Object
-        Dim T As Object
-        Dim C As Object
-        Dim A As Object
-        Dim M As Object
+        Dim N As Double
+        Dim T As Double
+        Dim C As Double
+        Dim A As Double
+        Dim M As Double
         ' Wraps any longitude into [-180, 180) because Int floors toward negative infinity.
         ' For example, Longi = -190 gives -10 + 360 - 180 = 170, and Longi = 190 gives -170.
         Dim LongTemp As Double = Longi + 180 - Int((Longi + 180) / 360) * 360 - 180 ' -180.00 .. 179.9
 
-        LatRad = Lat * Me.deg2rad
-        LongRad = LongTemp * Me.deg2rad
+        LatRad = Lat * deg2rad
+        LongRad = LongTemp * deg2rad
         LongTempRad = 0
 
         ' Standard 6° zones. LongTemp = -170 gives Int(10/6) + 1 = 2.
@@ -368,7 +368,7 @@ Public Class Project
 
 
         ' MerdianDeg is the zone's central meridian: zone 2 gives (2 - 1)·6 - 180 + 3 = -171°.
-        LongTempRad = MerdianDeg * Me.deg2rad
+        LongTempRad = MerdianDeg * deg2rad
 
 
         ' MAP Projection
@@ -416,19 +416,18 @@ Public Class Project
         Dim EE2 As Decimal
         Dim e1 As Double = (1 - Math.Sqrt(1 - E)) / (1 + Math.Sqrt(1 - E))
         Dim MerdianDeg As Double = 0
-        Dim m4 As Object
-        Dim u4 As Object
-        Dim N As Object
-        Dim T As Object
-        Dim C As Object
-        Dim M As Object
-        Dim mu As Object
-        Dim footprintLatitude As Object
+        Dim m4 As Double
+        Dim u4 As Double
+        Dim N As Double
+        Dim T As Double
+        Dim C As Double
+        Dim M As Double
+        Dim mu As Double
         Dim UTMEastCorrected As Double
         Dim UTMNorthCorrected As Double
         Dim letter As String
 
-        Dim xxx As Object
+        Dim scaledEasting As Double
         Dim zon As Integer
         Dim letterbit As Integer
 
@@ -459,7 +458,6 @@ Public Class Project
         ' M here is the footprint latitude in radians, not the arc length. It comes from a
         ' series in e1 = (1 - √(1 - e²))/(1 + √(1 - e²)).
         M = mu + (3 * e1 / 2 - 27 * e1 * e1 * e1 / 32) * Math.Sin(2 * mu) + (21 * e1 * e1 / 16 - 55 * e1 * e1 * e1 * e1 / 32) * Math.Sin(4 * mu) + (151 * e1 * e1 * e1 / 96 * Math.Sin(6 * mu))
-        footprintLatitude = M * rad2deg
         N = A / Math.Sqrt(1 - E * Math.Sin(M) * Math.Sin(M))
         T = Math.Tan(M) * Math.Tan(M)
         C = EE2 * Math.Cos(M) * Math.Cos(M)
@@ -467,18 +465,18 @@ Public Class Project
         ' Calculate Distance from the footprint of the central meridian to the
         ' foot of perpendicular from P onto the central meridian
         m4 = A * (1 - E) / ((1 - E * Math.Sin(M) * Math.Sin(M)) ^ 1.5)
-        ' xxx is the easting offset scaled by N·k0. The latitude and longitude corrections
-        ' below are power series in it.
-        xxx = (UTMEastCorrected / (N * k0))
+        ' scaledEasting is the easting offset scaled by N·k0. The latitude and longitude
+        ' corrections below are power series in it.
+        scaledEasting = (UTMEastCorrected / (N * k0))
         ' And find the point
-        Lat = M - (N * Math.Tan(M) / m4) * (xxx * xxx / 2 - (5 + 3 * T + 10 * C - 4 * C * C - 9 * EE2) * xxx * xxx * xxx * xxx / 24 _
-                + (61 + 90 * T + 298 * C + 45 * T * T - 252 * EE2 - 3 * C * C) * xxx * xxx * xxx * xxx * xxx * xxx / 720)
+        Lat = M - (N * Math.Tan(M) / m4) * (scaledEasting * scaledEasting / 2 - (5 + 3 * T + 10 * C - 4 * C * C - 9 * EE2) * scaledEasting * scaledEasting * scaledEasting * scaledEasting / 24 _
+                + (61 + 90 * T + 298 * C + 45 * T * T - 252 * EE2 - 3 * C * C) * scaledEasting * scaledEasting * scaledEasting * scaledEasting * scaledEasting * scaledEasting / 720)
 
         ' Convert values to degrees and adjust longBase to center of 6 degree zone
         Lat = Lat * rad2deg
 
         ' Calculate longitude
-        Longi = (xxx - (1 + 2 * T + C) * xxx * xxx * xxx / 6 + (5 - 2 * C + 28 * T - 3 * C * C + 8 * EE2 + 24 * T * T) * xxx * xxx * xxx * xxx * xxx / 120) / Math.Cos(M)
+        Longi = (scaledEasting - (1 + 2 * T + C) * scaledEasting * scaledEasting * scaledEasting / 6 + (5 - 2 * C + 28 * T - 3 * C * C + 8 * EE2 + 24 * T * T) * scaledEasting * scaledEasting * scaledEasting * scaledEasting * scaledEasting / 120) / Math.Cos(M)
 
         ' Longi is computed as a radian offset from the zone's central meridian, then added to
         ' that meridian in degrees.
@@ -586,7 +584,7 @@ Public Class Project
     ''' </summary>
     Private Shared Function merc_x(ByVal lon As Double) As Double
         Dim WGS84_RADIUS As Double = 6378137.0             '/* WGS84 Equatorial Radius in meters */
-        Return WGS84_RADIUS * Project.deg_rad(lon)
+        Return WGS84_RADIUS * deg_rad(lon)
         '/* using WGS84 parameters */
     End Function
     ''' <summary>
@@ -611,7 +609,7 @@ Public Class Project
         esltsq = 1 - dpm * dpm
         k = Math.Sqrt(esltsq)
 
-        dphi = Project.deg_rad(lat)
+        dphi = deg_rad(lat)
         sinphi = Math.Sin(dphi)
 
         lpm = k * sinphi
@@ -619,7 +617,7 @@ Public Class Project
         con = 0.5 * k
 
         lpm = Math.Pow(((1 - lpm) / (1 + lpm)), con)
-        Dim ts As Double = Math.Tan(0.5 * (Project.PI * 0.5 - dphi)) / lpm
+        Dim ts As Double = Math.Tan(0.5 * (PI * 0.5 - dphi)) / lpm
 
         Return (-(Bo1 * Math.Log(ts)))
     End Function
@@ -638,15 +636,15 @@ Public Class Project
             If Math.Abs(x) <= PI Then
                 Exit Do
             ElseIf (Math.Floor(Math.Abs(x / PI)) < 2) Then
-                x -= Project.sign(x) * Project.TWO_PI
-            ElseIf ((Math.Floor(Math.Abs(x / Project.TWO_PI)) < maxLong)) Then
-                x -= Math.Floor(x / Project.TWO_PI) * Project.TWO_PI
-            ElseIf ((Math.Floor(Math.Abs(x / (maxLong * Project.TWO_PI))) < maxLong)) Then
-                x -= Math.Floor(x / (maxLong * Project.TWO_PI)) * (Project.TWO_PI * maxLong)
-            ElseIf ((Math.Floor(Math.Abs(x / (dblLong * Project.TWO_PI))) < maxLong)) Then
-                x -= Math.Floor(x / (dblLong * Project.TWO_PI)) * (Project.TWO_PI * dblLong)
+                x -= sign(x) * TWO_PI
+            ElseIf ((Math.Floor(Math.Abs(x / TWO_PI)) < maxLong)) Then
+                x -= Math.Floor(x / TWO_PI) * TWO_PI
+            ElseIf ((Math.Floor(Math.Abs(x / (maxLong * TWO_PI))) < maxLong)) Then
+                x -= Math.Floor(x / (maxLong * TWO_PI)) * (TWO_PI * maxLong)
+            ElseIf ((Math.Floor(Math.Abs(x / (dblLong * TWO_PI))) < maxLong)) Then
+                x -= Math.Floor(x / (dblLong * TWO_PI)) * (TWO_PI * dblLong)
             Else
-                x -= Project.sign(x) * Project.TWO_PI
+                x -= sign(x) * TWO_PI
 
             End If
             count += 1
@@ -670,7 +668,7 @@ Public Class Project
     ''' Inverse spherical Mercator from metres on Radious_A to degrees latitude. m = 0 gives 0.
     ''' </summary>
     Private Shared Function LatMMtoDeg(ByVal m As Double) As Double
-        Dim lat As Double = m / Project.Radious_A
+        Dim lat As Double = m / Radious_A
         lat = Math.Exp(lat)
         lat = 2 * Math.Atan(lat) - PI / 2
         lat = lat * R2D
@@ -695,14 +693,14 @@ Public Class Project
     Private Shared Function albersQ(ByVal lat As Double) As Double
         ' Authalic q(φ) for φ in radians on Spheroid_E. It is used only to derive the Albers
         ' constants and in LL2Albers.
-        Dim q As Double = (1 - Project.Spheroid_E * Project.Spheroid_E) * (Math.Sin(lat) / (1 - Project.Spheroid_E * Project.Spheroid_E * Math.Pow(Math.Sin(lat), 2)) - 1 / (2 * Project.Spheroid_E) * Math.Log((1 - Project.Spheroid_E * Math.Sin(lat)) / (1 + Project.Spheroid_E * Math.Sin(lat))))
+        Dim q As Double = (1 - Spheroid_E * Spheroid_E) * (Math.Sin(lat) / (1 - Spheroid_E * Spheroid_E * Math.Pow(Math.Sin(lat), 2)) - 1 / (2 * Spheroid_E) * Math.Log((1 - Spheroid_E * Math.Sin(lat)) / (1 + Spheroid_E * Math.Sin(lat))))
         Return q
     End Function
     ''' <summary>
     ''' m(φ) = cos φ / √(1 - e² sin² φ) for φ in radians.
     ''' </summary>
     Private Shared Function albersM(ByVal lat As Double) As Double
-        Dim m As Double = Math.Cos(lat) / Math.Sqrt(1 - Project.Spheroid_E * Project.Spheroid_E * Math.Pow(Math.Sin(lat), 2))
+        Dim m As Double = Math.Cos(lat) / Math.Sqrt(1 - Spheroid_E * Spheroid_E * Math.Pow(Math.Sin(lat), 2))
         Return m
     End Function
     ''' <summary>
@@ -821,19 +819,14 @@ Public Class Project
                         ' from rf.
                         b = -1
                         rf = 298.257222101
-                        Exit Select
                     Case 1 ' WGS72
                         a = 6378135
                         b = 6356750.5
                         rf = -1
-                        Exit Select
                     Case 2 'CLARKE = 2
                         a = 6378206.4
                         b = 6356583.8
                         rf = -1
-                        Exit Select
-                    Case Else
-                        Dim ua As Integer
                 End Select
             End Sub
         End Class
@@ -901,22 +894,22 @@ Public Class Project
             ' Latitudes and longitudes are in radians. The result is in the units of b, metres
             ' for the three built-in spheroids.
             Dim alpha1 As Double
-            Dim cosLambdaM As Double
-            Dim cosSigma As Double
-            Dim cosSquaredAlpha As Double
+            Dim longitudeDifference As Double
+            Dim cosU2 As Double
+            Dim cosU1 As Double
             Dim sigma As Double
-            Dim lambdaM As Double
-            Dim c As Double
+            Dim lambda As Double
+            Dim uSquared As Double
             Dim capA As Double
             Dim capB As Double
-            Dim s1 As Double
-            Dim s2 As Double
-            Dim sinLambdaM As Double
-            Dim sinSigma As Double
-            Dim cos2sigmaM As Double
+            Dim sinU1 As Double
+            Dim sinU2 As Double
+            Dim cosLambda As Double
+            Dim sinLambda As Double
+            Dim twoSigmaM As Double
             Dim deltaLambdaM As Double
-            Dim lambdaMDelta As Double
-            Dim cosArc As Double
+            Dim lambdaChange As Double
+            Dim cosSigma As Double
             Dim deltaSigma As Double
             ' The change in lambda settles near 1e-12 rad, not at zero; nearly antipodal points
             ' may not settle at all, so the loop stops after 100 passes.
@@ -925,37 +918,37 @@ Public Class Project
             ' Reduced latitudes, atan((1 - f)·tan φ).
             Dim u1 As Double = Math.Atan((1.0 - f) * Math.Tan(r.lat))
             Dim u2 As Double = Math.Atan((1.0 - f) * Math.Tan(s.lat))
-            s1 = Math.Sin(u1)
-            s2 = Math.Sin(u2)
+            sinU1 = Math.Sin(u1)
+            sinU2 = Math.Sin(u2)
 
-            cosSquaredAlpha = Math.Cos(u1)
-            cosSigma = Math.Cos(u2)
+            cosU1 = Math.Cos(u1)
+            cosU2 = Math.Cos(u2)
 
-            cosLambdaM = s.lon - r.lon
-            lambdaM = cosLambdaM
-            sinLambdaM = Math.Cos(cosLambdaM)
-            sinSigma = Math.Sin(cosLambdaM)
+            longitudeDifference = s.lon - r.lon
+            lambda = longitudeDifference
+            cosLambda = Math.Cos(longitudeDifference)
+            sinLambda = Math.Sin(longitudeDifference)
 
             Do
-                cosArc = s1 * s2 + cosSquaredAlpha * cosSigma * sinLambdaM
-                sigma = Math.Acos(Math.Min(cosArc, 1.0))
+                cosSigma = sinU1 * sinU2 + cosU1 * cosU2 * cosLambda
+                sigma = Math.Acos(Math.Min(cosSigma, 1.0))
                 ' Coincident points have no arc, and sin(sigma) = 0 would divide zero by zero.
                 If sigma = 0 Then Return 0
                 ' Rounding can take the sine just past 1 on the equator, where asin gives NaN.
-                alpha1 = Math.Asin(Math.Min(Math.Max(cosSquaredAlpha * cosSigma * sinSigma / Math.Sin(sigma), -1.0), 1.0))
-                cos2sigmaM = Math.Acos(cosArc - (2.0 * s1 * s2) / (Math.Cos(alpha1) * Math.Cos(alpha1)))
-                deltaLambdaM = deltaLongitude(alpha1, sigma, cos2sigmaM)
-                lambdaMDelta = lambdaM - (cosLambdaM + deltaLambdaM)
-                lambdaM = cosLambdaM + deltaLambdaM
-                sinLambdaM = Math.Cos(lambdaM)
-                sinSigma = Math.Sin(lambdaM)
+                alpha1 = Math.Asin(Math.Min(Math.Max(cosU1 * cosU2 * sinLambda / Math.Sin(sigma), -1.0), 1.0))
+                twoSigmaM = Math.Acos(cosSigma - (2.0 * sinU1 * sinU2) / (Math.Cos(alpha1) * Math.Cos(alpha1)))
+                deltaLambdaM = deltaLongitude(alpha1, sigma, twoSigmaM)
+                lambdaChange = lambda - (longitudeDifference + deltaLambdaM)
+                lambda = longitudeDifference + deltaLambdaM
+                cosLambda = Math.Cos(lambda)
+                sinLambda = Math.Sin(lambda)
                 iterations += 1
-            Loop While Math.Abs(lambdaMDelta) > 1.0E-12 And iterations < 100
+            Loop While Math.Abs(lambdaChange) > 1.0E-12 And iterations < 100
 
-            c = mu2(alpha1)
-            capA = bigA(c)
-            capB = bigB(c)
-            deltaSigma = capB * Math.Sin(sigma) * (Math.Cos(cos2sigmaM) + capB * cosArc * (-1 + 2 * (Math.Cos(cos2sigmaM) * Math.Cos(cos2sigmaM))) / 4.0)
+            uSquared = mu2(alpha1)
+            capA = bigA(uSquared)
+            capB = bigB(uSquared)
+            deltaSigma = capB * Math.Sin(sigma) * (Math.Cos(twoSigmaM) + capB * cosSigma * (-1 + 2 * (Math.Cos(twoSigmaM) * Math.Cos(twoSigmaM))) / 4.0)
             Return b * (capA * (sigma - deltaSigma))
 
         End Function
@@ -971,65 +964,65 @@ Public Class Project
         Function direction(ByVal r As Geographic, ByVal s As Geographic) As Double
             Dim alpha1 As Double
             Dim alpha2 As Double
-            Dim cosLambdaM As Double
-            Dim cosSigma As Double
-            Dim cosSquaredAlpha As Double
+            Dim longitudeDifference As Double
+            Dim cosU2 As Double
+            Dim cosU1 As Double
             Dim sigma As Double
-            Dim lambdaM As Double
-            Dim c As Double
+            Dim lambda As Double
+            Dim uSquared As Double
             Dim capA As Double
             Dim capB As Double
-            Dim s1 As Double
-            Dim s2 As Double
-            Dim sinLambdaM As Double
-            Dim sinSigma As Double
-            Dim cos2sigmaM As Double
+            Dim sinU1 As Double
+            Dim sinU2 As Double
+            Dim cosLambda As Double
+            Dim sinLambda As Double
+            Dim twoSigmaM As Double
             Dim deltaLambdaM As Double
-            Dim lambdaMDelta As Double
-            Dim cosArc As Double
+            Dim lambdaChange As Double
+            Dim cosSigma As Double
             Dim deltaSigma As Double
             Dim iterations As Integer = 0
 
             Dim u1 As Double = Math.Atan((1.0 - f) * Math.Tan(r.lat))
             Dim u2 As Double = Math.Atan((1.0 - f) * Math.Tan(s.lat))
-            s1 = Math.Sin(u1)
-            s2 = Math.Sin(u2)
+            sinU1 = Math.Sin(u1)
+            sinU2 = Math.Sin(u2)
 
-            cosSquaredAlpha = Math.Cos(u1)
-            cosSigma = Math.Cos(u2)
+            cosU1 = Math.Cos(u1)
+            cosU2 = Math.Cos(u2)
 
-            cosLambdaM = s.lon - r.lon
-            lambdaM = cosLambdaM
-            sinLambdaM = Math.Cos(cosLambdaM)
-            sinSigma = Math.Sin(cosLambdaM)
+            longitudeDifference = s.lon - r.lon
+            lambda = longitudeDifference
+            cosLambda = Math.Cos(longitudeDifference)
+            sinLambda = Math.Sin(longitudeDifference)
 
             Do
-                cosArc = s1 * s2 + cosSquaredAlpha * cosSigma * sinLambdaM
-                sigma = Math.Acos(Math.Min(cosArc, 1.0))
+                cosSigma = sinU1 * sinU2 + cosU1 * cosU2 * cosLambda
+                sigma = Math.Acos(Math.Min(cosSigma, 1.0))
                 ' Coincident points have no arc, and sin(sigma) = 0 would divide zero by zero.
                 If sigma = 0 Then Return 0
                 ' Rounding can take the sine just past 1 on the equator, where asin gives NaN.
-                alpha1 = Math.Asin(Math.Min(Math.Max(cosSquaredAlpha * cosSigma * sinSigma / Math.Sin(sigma), -1.0), 1.0))
-                cos2sigmaM = Math.Acos(cosArc - (2.0 * s1 * s2) / (Math.Cos(alpha1) * Math.Cos(alpha1)))
-                deltaLambdaM = deltaLongitude(alpha1, sigma, cos2sigmaM)
-                lambdaMDelta = lambdaM - (cosLambdaM + deltaLambdaM)
-                lambdaM = cosLambdaM + deltaLambdaM
-                sinLambdaM = Math.Cos(lambdaM)
-                sinSigma = Math.Sin(lambdaM)
+                alpha1 = Math.Asin(Math.Min(Math.Max(cosU1 * cosU2 * sinLambda / Math.Sin(sigma), -1.0), 1.0))
+                twoSigmaM = Math.Acos(cosSigma - (2.0 * sinU1 * sinU2) / (Math.Cos(alpha1) * Math.Cos(alpha1)))
+                deltaLambdaM = deltaLongitude(alpha1, sigma, twoSigmaM)
+                lambdaChange = lambda - (longitudeDifference + deltaLambdaM)
+                lambda = longitudeDifference + deltaLambdaM
+                cosLambda = Math.Cos(lambda)
+                sinLambda = Math.Sin(lambda)
                 iterations += 1
-            Loop While Math.Abs(lambdaMDelta) > 1.0E-12 And iterations < 100
+            Loop While Math.Abs(lambdaChange) > 1.0E-12 And iterations < 100
 
-            c = mu2(alpha1)
-            capA = bigA(c)
-            capB = bigB(c)
+            uSquared = mu2(alpha1)
+            capA = bigA(uSquared)
+            capB = bigB(uSquared)
 
             deltaSigma = capB * Math.Sin(sigma) * _
-                (Math.Cos(cos2sigmaM) + capB * cosArc * _
-                (-1 + 2 * (Math.Cos(cos2sigmaM) * Math.Cos(cos2sigmaM))) / 4)
+                (Math.Cos(twoSigmaM) + capB * cosSigma * _
+                (-1 + 2 * (Math.Cos(twoSigmaM) * Math.Cos(twoSigmaM))) / 4)
 
             Dim dist As Double = b * (capA * (sigma - deltaSigma))
 
-            alpha2 = Math.Atan2(cosSigma * sinSigma, cosSquaredAlpha * s2 - s1 * cosSigma * sinLambdaM)
+            alpha2 = Math.Atan2(cosU2 * sinLambda, cosU1 * sinU2 - sinU1 * cosU2 * cosLambda)
 
             ' Brings the azimuth into [0, 2π).
             If alpha2 < 0 Then
@@ -1050,10 +1043,6 @@ Public Class Project
         Function project(ByVal r As Geographic, ByVal length As Double, ByVal angle As Double) As Geographic
 
 
-            ' cf is the second eccentricity √(a² - b²)/b.
-            Dim cf As Double = Math.Sqrt(a * a - b * b) / b
-            Dim c As Double = cf * cf
-
             Dim theta As Double = Math.Atan((1.0 - f) * Math.Tan(r.lat))
             Dim cosTheta As Double = Math.Cos(theta)
             Dim sinTheta As Double = Math.Sin(theta)
@@ -1064,16 +1053,16 @@ Public Class Project
 
             Dim sinAlpha As Double = cosTheta * sinAngle
 
-            Dim phi As Double = Math.Asin(sinAlpha)
-            Dim cosSquaredAlpha As Double = mu2(phi)
-            Dim capA As Double = bigA(cosSquaredAlpha)
-            Dim capB As Double = bigB(cosSquaredAlpha)
+            Dim alpha As Double = Math.Asin(sinAlpha)
+            Dim uSquared As Double = mu2(alpha)
+            Dim capA As Double = bigA(uSquared)
+            Dim capB As Double = bigB(uSquared)
             ' First approximation of the arc on the auxiliary sphere: distance / (b·A). length
             ' must be in the units of b.
             Dim y As Double = length / (b * capA)
             Dim z As Double = y
 
-            Dim cos2sigmaM As Double
+            Dim twoSigmaM As Double
             Dim deltaSigma As Double
             Dim deltaSigmaTrunc As Double
             Dim cosDeltaSigma As Double
@@ -1084,9 +1073,9 @@ Public Class Project
 
 
             Do
-                cos2sigmaM = 2 * tSub1 + z
-                deltaSigma = capB * Math.Sin(z) * (Math.Cos(cos2sigmaM) + 0.25 * capB * Math.Cos(z) * _
-                    (-1 + 2 * (Math.Cos(cos2sigmaM) * Math.Cos(cos2sigmaM))))
+                twoSigmaM = 2 * tSub1 + z
+                deltaSigma = capB * Math.Sin(z) * (Math.Cos(twoSigmaM) + 0.25 * capB * Math.Cos(z) * _
+                    (-1 + 2 * (Math.Cos(twoSigmaM) * Math.Cos(twoSigmaM))))
                 deltaSigmaTrunc = z - (y + deltaSigma)
                 z = y + deltaSigma
                 iterations += 1
@@ -1107,7 +1096,7 @@ Public Class Project
             lambda = Math.Atan2(sinDeltaSigma * sinAngle, cosTheta * cosDeltaSigma - sinTheta * sinDeltaSigma * cosAngle)
 
             ' Returned latitude and longitude are in radians. The longitude is not wrapped.
-            newProjection.lon = r.lon + lambda - deltaLongitude(phi, z, cos2sigmaM)
+            newProjection.lon = r.lon + lambda - deltaLongitude(alpha, z, twoSigmaM)
 
 
             Return newProjection
