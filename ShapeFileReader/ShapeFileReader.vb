@@ -80,29 +80,27 @@ Public Class ShapeFileReader
     ''' </summary>
     Public Function OpenFile() As Integer
 
-        Dim iLayer As Integer
-        Dim nShapeCount As Integer
+        Dim nEntities As Integer
+        Dim nFieldCount As Integer
         Dim lShapeType As SHPDLL.ShapeType
         Dim hDBFHandle As IntPtr
         Dim iShape As Integer
         Dim hSHP As IntPtr
-        Dim chFieldName As Integer
-        Dim chRecord As Integer
-        Dim chWidth As Integer
-        Dim pszFilename As String
+        Dim iField As Integer
+        Dim fieldDecimals As Integer
+        Dim fieldWidth As Integer
         Dim padfMinBound As Double()
         Dim padfMaxBound As Double()
-        Dim dfMinBound As SHPDLL.SHPObject
+        Dim shapeObject As SHPDLL.SHPObject
         Dim hEntity As IntPtr
 
         Const dDistTolerance As Double = 0.01
 
-        pszFilename = pFileName
         Try
 
             ' The same base name opens both the .shp geometry and the .dbf attribute table.
-            hSHP = SHPDLL.SHPOpen(pszFilename, "rb")
-            hDBFHandle = SHPDLL.DBFOpen(pszFilename, "rb")
+            hSHP = SHPDLL.SHPOpen(pFileName, "rb")
+            hDBFHandle = SHPDLL.DBFOpen(pFileName, "rb")
 
         Catch
             MsgBox(("Invalid Shape file name.  Error description= " & Err.Description))
@@ -118,8 +116,8 @@ Public Class ShapeFileReader
         padfMinBound = New Double() {0, 0, 0, 0}
         padfMaxBound = New Double() {0, 0, 0, 0}
         Try
-            ' iLayer receives the entity count, which bounds the shape loop.
-            SHPDLL.SHPGetInfo(hSHP, iLayer, lShapeType, padfMinBound, padfMaxBound)
+            ' The entity count bounds the shape loop.
+            SHPDLL.SHPGetInfo(hSHP, nEntities, lShapeType, padfMinBound, padfMaxBound)
         Catch
             MsgBox("Invalid Shape file.  Error description = " & Err.Description)
             SHPDLL.SHPClose(hSHP)
@@ -130,11 +128,11 @@ Public Class ShapeFileReader
 
         If GeometryTypeOverride = -1 Then
             Select Case lShapeType
-                Case 1, 8, 11, 18, 21, 28
+                Case SHPDLL.ShapeType.Point, SHPDLL.ShapeType.MultiPoint, SHPDLL.ShapeType.PointZ, SHPDLL.ShapeType.MultiPointZ, SHPDLL.ShapeType.PointM, SHPDLL.ShapeType.MultiPointM
                     GeometryType = 0 'point, for clsShapeFileReader
-                Case 3, 13, 23
+                Case SHPDLL.ShapeType.PolyLine, SHPDLL.ShapeType.PolyLineZ, SHPDLL.ShapeType.PolyLineM
                     GeometryType = 1 'linestring, for clsShapeFileReader
-                Case 5, 15, 25
+                Case SHPDLL.ShapeType.Polygon, SHPDLL.ShapeType.PolygonZ, SHPDLL.ShapeType.PolygonM
                     GeometryType = 2 'polygon, for clsShapeFileReader
                 Case Else 'undefined
                     ' Unlisted type codes leave GeometryType at -1. Then no vertices are copied,
@@ -146,104 +144,99 @@ Public Class ShapeFileReader
         End If
 
 
-        ' This holds the attribute field count, not the shape count. It sizes chType and bounds
-        ' both field loops.
-        nShapeCount = SHPDLL.DBFGetFieldCount(hDBFHandle)
-        dfMinBound = New SHPDLL.SHPObject
-        Dim chType(nShapeCount) As SHPDLL.DBFFieldType
+        ' The attribute field count sizes fieldTypes and bounds both field loops.
+        nFieldCount = SHPDLL.DBFGetFieldCount(hDBFHandle)
+        shapeObject = New SHPDLL.SHPObject
+        Dim fieldTypes(nFieldCount) As SHPDLL.DBFFieldType
 
         AttributeNames = New List(Of String) 'clear
-        Dim fieldTypeToPrint As Char
-        For chFieldName = 0 To nShapeCount - 1
+        For iField = 0 To nFieldCount - 1
             ' A dBase field name is at most 11 characters, so 12 leaves room for the terminator.
             Dim buffer As New System.Text.StringBuilder(12)
             'as long as the list of fields for each shape will remain constant, 5/31/2007
-            chType(chFieldName) = SHPDLL.DBFGetFieldInfo(hDBFHandle, chFieldName, buffer, chWidth, chRecord)
-            ' Names are added in field order, so each name's index matches chFieldName in the
-            ' value rows.
+            fieldTypes(iField) = SHPDLL.DBFGetFieldInfo(hDBFHandle, iField, buffer, fieldWidth, fieldDecimals)
+            ' Names are added in field order, so each name's index matches iField in the value
+            ' rows.
             AttributeNames.Add(buffer.ToString) 'for the problem with new file being smaller than the old one
 
-            fieldTypeToPrint = CStr(SHPDLL.DBFGetNativeFieldType(hDBFHandle, chFieldName))
-
-        Next chFieldName
+        Next iField
         AttributeValues = New ArrayList
         features = New List(Of List(Of PointD))
 
-        Dim vertex As Double()
-        Dim vertex2 As Double()
+        Dim vertexX As Double()
+        Dim vertexY As Double()
         Dim iLastPart As Integer
 
-        Dim rngV As PointD
+        Dim previousPoint As PointD
         Dim pointList As List(Of PointD)
-        Dim pointCount As Integer = 0
 
         Dim attributes As List(Of String)
 
-        For iShape = 0 To iLayer - 1
+        For iShape = 0 To nEntities - 1
             hEntity = SHPDLL.SHPReadObject(hSHP, iShape)
 
-            Marshal.PtrToStructure(hEntity, CType(dfMinBound, SHPDLL.SHPObject))
+            Marshal.PtrToStructure(hEntity, shapeObject)
 
             ' Each shape's own bounds widen the file envelope.
-            If Me.minX > dfMinBound.dfXMin Then
-                Me.minX = dfMinBound.dfXMin
+            If Me.minX > shapeObject.dfXMin Then
+                Me.minX = shapeObject.dfXMin
             End If
 
 
-            If Me.minY > dfMinBound.dfYMin Then
-                Me.minY = dfMinBound.dfYMin
+            If Me.minY > shapeObject.dfYMin Then
+                Me.minY = shapeObject.dfYMin
             End If
 
 
-            If Me.maxX < dfMinBound.dfXMax Then
-                Me.maxX = dfMinBound.dfXMax
+            If Me.maxX < shapeObject.dfXMax Then
+                Me.maxX = shapeObject.dfXMax
             End If
-            If Me.maxY < dfMinBound.dfYMax Then
-                Me.maxY = dfMinBound.dfYMax
+            If Me.maxY < shapeObject.dfYMax Then
+                Me.maxY = shapeObject.dfYMax
             End If
 
 
             'create list requided for shpid value
-            vertex = New Double(dfMinBound.nVertices - 1) {}
-            vertex2 = New Double(dfMinBound.nVertices - 1) {}
+            vertexX = New Double(shapeObject.nVertices - 1) {}
+            vertexY = New Double(shapeObject.nVertices - 1) {}
             ' nVertices doubles are copied from native memory into managed arrays before the
             ' geometry is built.
             ' A null shape has no vertex arrays at all.
-            If dfMinBound.nVertices > 0 Then
-                Marshal.Copy(dfMinBound.padfX, vertex, 0, dfMinBound.nVertices)
-                Marshal.Copy(dfMinBound.padfY, vertex2, 0, dfMinBound.nVertices)
+            If shapeObject.nVertices > 0 Then
+                Marshal.Copy(shapeObject.padfX, vertexX, 0, shapeObject.nVertices)
+                Marshal.Copy(shapeObject.padfY, vertexY, 0, shapeObject.nVertices)
             End If
             SHPDLL.SHPDestroyObject(hEntity)
 
             pointList = New List(Of PointD)
-            rngV = New PointD
+            previousPoint = New PointD
             iLastPart = 0
 
             If (GeometryType = 2) Then
-                For inVerIdx = 0 To dfMinBound.nVertices - 1
+                For inVerIdx = 0 To shapeObject.nVertices - 1
                     Dim p As New PointD
                     If inVerIdx = 0 Then
                         iLastPart = 0
 
-                        rngV.X = vertex(inVerIdx)
-                        rngV.Y = vertex2(inVerIdx)
-                        p.X = vertex(inVerIdx)
-                        p.Y = vertex2(inVerIdx)
+                        previousPoint.X = vertexX(inVerIdx)
+                        previousPoint.Y = vertexY(inVerIdx)
+                        p.X = vertexX(inVerIdx)
+                        p.Y = vertexY(inVerIdx)
                         pointList.Add(p)
                     Else
                         ' The tolerance is applied to each axis separately, so dx = 0.005 with dy
                         ' = 0.02 is not flagged. A flagged point only raises a warning and is
                         ' still added.
-                        If Math.Abs(rngV.X - vertex(inVerIdx)) < (dDistTolerance) And Math.Abs(rngV.Y - vertex2(inVerIdx)) < (dDistTolerance) Then
+                        If Math.Abs(previousPoint.X - vertexX(inVerIdx)) < (dDistTolerance) And Math.Abs(previousPoint.Y - vertexY(inVerIdx)) < (dDistTolerance) Then
                             MsgBox("Warning. Found a point within one meter of the next one (but kept it)")
 
 
                         End If
-                        p.X = vertex(inVerIdx)
-                        p.Y = vertex2(inVerIdx)
+                        p.X = vertexX(inVerIdx)
+                        p.Y = vertexY(inVerIdx)
                         pointList.Add(p)
-                        rngV.X = p.X
-                        rngV.Y = p.Y
+                        previousPoint.X = p.X
+                        previousPoint.Y = p.Y
 
                         ' A part ends when the newest point equals the first point of the current
                         ' part. For vertices A,B,C,A,D,E,D, iLastPart becomes 4 after index 3 and
@@ -266,25 +259,25 @@ Public Class ShapeFileReader
             End If
 
             If (GeometryType = 1 Or GeometryType = 0) Then
-                For inVerIdx = 0 To dfMinBound.nVertices - 1
+                For inVerIdx = 0 To shapeObject.nVertices - 1
                     Dim p As New PointD
                     If inVerIdx = 0 Then
                         iLastPart = 0
 
-                        rngV.X = vertex(inVerIdx)
-                        rngV.Y = vertex2(inVerIdx)
-                        p.X = vertex(inVerIdx)
-                        p.Y = vertex2(inVerIdx)
+                        previousPoint.X = vertexX(inVerIdx)
+                        previousPoint.Y = vertexY(inVerIdx)
+                        p.X = vertexX(inVerIdx)
+                        p.Y = vertexY(inVerIdx)
                         pointList.Add(p)
                     Else
-                        If Math.Abs(rngV.X - vertex(inVerIdx)) < (dDistTolerance) And Math.Abs(rngV.Y - vertex2(inVerIdx)) < (dDistTolerance) Then
+                        If Math.Abs(previousPoint.X - vertexX(inVerIdx)) < (dDistTolerance) And Math.Abs(previousPoint.Y - vertexY(inVerIdx)) < (dDistTolerance) Then
                             MsgBox("Warning.  Found a point within one meter of the next one (but kept it)")
                         End If
-                        p.X = vertex(inVerIdx)
-                        p.Y = vertex2(inVerIdx)
+                        p.X = vertexX(inVerIdx)
+                        p.Y = vertexY(inVerIdx)
                         pointList.Add(p)
-                        rngV.X = p.X
-                        rngV.Y = p.Y
+                        previousPoint.X = p.X
+                        previousPoint.Y = p.Y
 
                     End If
 
@@ -300,42 +293,42 @@ Public Class ShapeFileReader
             attributes = New List(Of String)
 
 
-            For chFieldName = 0 To nShapeCount - 1
-                Select Case chType(chFieldName)
-                    Case 2 'SHPT_DOUBLE
+            For iField = 0 To nFieldCount - 1
+                Select Case fieldTypes(iField)
+                    Case SHPDLL.DBFFieldType.FTDouble
                         ' A return of 0 means the field holds a value.
-                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, chFieldName) = 0 Then
-                            attributes.Add(CStr(SHPDLL.DBFReadDoubleAttribute(hDBFHandle, iShape, chFieldName)))
+                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, iField) = 0 Then
+                            attributes.Add(CStr(SHPDLL.DBFReadDoubleAttribute(hDBFHandle, iShape, iField)))
                         Else
                             attributes.Add(" ")
                         End If
-                    Case 3 'SHPT_LOGICAL
-                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, chFieldName) = 0 Then
-                            attributes.Add(CStr(SHPDLL.DBFReadLogicalAttribute(hDBFHandle, iShape, chFieldName)))
+                    Case SHPDLL.DBFFieldType.FTLogical
+                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, iField) = 0 Then
+                            attributes.Add(CStr(SHPDLL.DBFReadLogicalAttribute(hDBFHandle, iShape, iField)))
                         Else
                             attributes.Add(" ")
                         End If
-                    Case 1 'SHPT_INT
-                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, chFieldName) = 0 Then
-                            attributes.Add(CStr(SHPDLL.DBFReadIntegerAttribute(hDBFHandle, iShape, chFieldName)))
-                        Else
-                            attributes.Add(" ")
-                        End If
-
-                    Case 5 'SHPT_DATE
-                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, chFieldName) = 0 Then
-                            attributes.Add(CStr(SHPDLL.DBFReadDateAttribute(hDBFHandle, iShape, chFieldName)))
+                    Case SHPDLL.DBFFieldType.FTInteger
+                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, iField) = 0 Then
+                            attributes.Add(CStr(SHPDLL.DBFReadIntegerAttribute(hDBFHandle, iShape, iField)))
                         Else
                             attributes.Add(" ")
                         End If
 
-                    Case 4 'SHPT_NULL
+                    Case SHPDLL.DBFFieldType.FTDate
+                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, iField) = 0 Then
+                            attributes.Add(CStr(SHPDLL.DBFReadDateAttribute(hDBFHandle, iShape, iField)))
+                        Else
+                            attributes.Add(" ")
+                        End If
+
+                    Case SHPDLL.DBFFieldType.FTInvalid
                         ' A null, absent or unhandled value is stored as a single space, so each
                         ' row keeps one entry per field.
                         attributes.Add(" ")
 
                     Case Else
-                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, chFieldName) = 0 Then
+                        If SHPDLL.DBFIsAttributeNULL(hDBFHandle, iShape, iField) = 0 Then
                             attributes.Add(" ")
                         Else
                             attributes.Add(" ")

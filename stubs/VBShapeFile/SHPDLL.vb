@@ -23,17 +23,13 @@ Public Class SHPDLL
         MultiPatch = 31
     End Enum
 
-    ''' <summary>
-    ''' Numbered as ShapeFileReader's Case values read them; shapelib's own numbers are FTDate 4 and
-    ''' FTInvalid 5, swapped in DBFGetFieldInfo.
-    ''' </summary>
     Public Enum DBFFieldType
         FTString = 0
         FTInteger = 1
         FTDouble = 2
         FTLogical = 3
-        FTInvalid = 4
-        FTDate = 5
+        FTDate = 4
+        FTInvalid = 5
     End Enum
 
     ''' <summary>
@@ -75,8 +71,8 @@ Public Class SHPDLL
     Private Shared Sub NativeSHPGetInfo(ByVal hSHP As IntPtr, ByRef pnEntities As Integer, ByRef pnShapeType As ShapeType, ByVal padfMinBound As Double(), ByVal padfMaxBound As Double())
     End Sub
 
-    <DllImport(ShapeLib, EntryPoint:="DBFGetFieldInfo")>
-    Private Shared Function NativeDBFGetFieldInfo(ByVal hDBF As IntPtr, ByVal iField As Integer, ByVal szFieldName As StringBuilder, ByRef pnWidth As Integer, ByRef pnDecimals As Integer) As DBFFieldType
+    <DllImport(ShapeLib)>
+    Public Shared Function DBFGetFieldInfo(ByVal hDBF As IntPtr, ByVal iField As Integer, ByVal szFieldName As StringBuilder, ByRef pnWidth As Integer, ByRef pnDecimals As Integer) As DBFFieldType
     End Function
 
     <DllImport(ShapeLib, EntryPoint:="DBFReadStringAttribute")>
@@ -89,10 +85,6 @@ Public Class SHPDLL
 
     <DllImport(ShapeLib)>
     Public Shared Function DBFGetFieldCount(ByVal hDBF As IntPtr) As Integer
-    End Function
-
-    <DllImport(ShapeLib)>
-    Public Shared Function DBFGetNativeFieldType(ByVal hDBF As IntPtr, ByVal iField As Integer) As Byte
     End Function
 
     <DllImport(ShapeLib)>
@@ -137,17 +129,6 @@ Public Class SHPDLL
     Public Shared Sub SHPGetInfo(ByVal hSHP As IntPtr, ByRef pnEntities As Integer, ByRef pnShapeType As ShapeType, ByVal padfMinBound As Double(), ByVal padfMaxBound As Double())
         NativeSHPGetInfo(Checked(hSHP, "shape file"), pnEntities, pnShapeType, padfMinBound, padfMaxBound)
     End Sub
-
-    Public Shared Function DBFGetFieldInfo(ByVal hDBF As IntPtr, ByVal iField As Integer, ByVal szFieldName As StringBuilder, ByRef pnWidth As Integer, ByRef pnDecimals As Integer) As DBFFieldType
-        Dim fieldType = NativeDBFGetFieldInfo(hDBF, iField, szFieldName, pnWidth, pnDecimals)
-        Select Case fieldType
-            Case DBFFieldType.FTInvalid
-                Return DBFFieldType.FTDate
-            Case DBFFieldType.FTDate
-                Return DBFFieldType.FTInvalid
-        End Select
-        Return fieldType
-    End Function
 
     Public Shared Function DBFReadLogicalAttribute(ByVal hDBF As IntPtr, ByVal iShape As Integer, ByVal iField As Integer) As String
         Return Marshal.PtrToStringAnsi(NativeDBFReadLogicalAttribute(hDBF, iShape, iField))
