@@ -3,7 +3,7 @@
 set -euo pipefail
 cd "$(dirname "$0")"
 bash setup.sh
-dotnet build 002_WoodLotapp/src/WoodLotapp.vbproj -nologo -v q
+dotnet build WoodLotapp/WoodLotapp.vbproj -nologo -v q
 export MONO_IOMAP=all
-exe=002_WoodLotapp/src/bin/Debug/net48/WoodLotapp.exe
+exe=WoodLotapp/bin/Debug/net48/WoodLotapp.exe
 if [ -n "${DISPLAY:-}" ]; then exec mono "$exe"; else exec xvfb-run -a -s "-screen 0 1280x1024x24" mono "$exe"; fi
