@@ -83,7 +83,6 @@ Public Class MainMenu
             Dim newbuilder = New SQLGeomBuilder.SQLGeomBuilder()
             'convert polygon ring to SQL geometry
             Dim polygeom = newbuilder.Array2SQLGeom(ring, 2)
-            Dim builder = New SqlGeometryBuilder
             Dim ptwrk = SqlGeometry.Point(pt.X, pt.Y, 0)
             ' Any failure is shown to the user and then rethrown as a new generic Exception, so
             ' callers do not get the original error.

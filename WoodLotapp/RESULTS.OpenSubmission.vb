@@ -1,6 +1,4 @@
-Imports SharedResources.CommonResults
 Imports CommonClasses
-Imports CommonClasses.CommonTools
 Imports System.Xml
 Imports System.Xml.XPath
 Imports System.IO
@@ -18,7 +16,6 @@ Partial Public Class RESULTS
         Dim j As Integer
         Dim path1 As String = ""
         Dim xmlDoc As XElement = Nothing
-        Dim temp As String
         Dim xel As XElement
         Dim xmlDoc2 As XElement
         Dim emailaddress, telephoneNumber, distriictCode, clientCode, clientLocationCode, licenseeContact, batchReferenceDate As String

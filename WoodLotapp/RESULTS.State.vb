@@ -1,5 +1,3 @@
-Imports CommonClasses.RichTextBoxSpace
-
 Partial Public Class RESULTS
     Inherits System.Windows.Forms.Form
 

@@ -42,9 +42,3 @@ Public Class SqlGeometry
         Return New SqlGeometry(GeometryFixer.Fix(geom))
     End Function
 End Class
-
-''' <summary>
-''' Builds a SqlGeometry step by step; the program only creates one.
-''' </summary>
-Public Class SqlGeometryBuilder
-End Class
