@@ -155,7 +155,6 @@ Public Class Form1
             Dim ymin As Double
             Dim xmax As Double
             Dim ymax As Double
-            Dim new_pron_y As Double
             Dim new_pt As PointD
             Dim this_poly As List(Of PointD)
             Dim tmp_pts As List(Of PointD)
@@ -180,8 +179,7 @@ Public Class Form1
                     new_pt.X = (this_poly(X).X - xmin) / ((xmax - xmin) / PictureBox1.Width)
 
                     'translate the y value.
-                    new_pron_y = PictureBox1.Height - (this_poly(X).Y - ymin) / ((ymax - ymin) / PictureBox1.Height)
-                    new_pt.Y = new_pron_y
+                    new_pt.Y = PictureBox1.Height - (this_poly(X).Y - ymin) / ((ymax - ymin) / PictureBox1.Height)
                     tmp_pts.Add(new_pt)
                 Next X
 
@@ -220,8 +218,8 @@ Public Class Form1
                         Dim ptfs(partpts.Length - 1) As PointF
                         For X = 0 To partpts.Length - 1
                             Dim ptf As New PointF
-                            ptf.X = (CType(partpts(X), CommonClasses.PointD)).ptF.X
-                            ptf.Y = (CType(partpts(X), CommonClasses.PointD)).ptF.Y
+                            ptf.X = partpts(X).ptF.X
+                            ptf.Y = partpts(X).ptF.Y
 
                             ptfs(X) = ptf
                         Next

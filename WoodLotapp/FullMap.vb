@@ -120,7 +120,6 @@ Public Class FullMap
                  "</html>" & _
                  vbCrLf)
 
-        Dim crap As String = b.ToString
         WebBrowser1.DocumentText = b.ToString
     End Sub
 

@@ -28,11 +28,10 @@ Public Class MainMenu
 
     Private Sub btnClear_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClear.Click
         Dim ans As Integer
-        ' MsgBox returns 1 for OK, so only OK clears the settings and Cancel or closing the box
-        ' leaves them unchanged.
+        ' Only OK clears the settings; Cancel or closing the box leaves them unchanged.
         ans = MsgBox("Are you Sure!?", vbOKCancel)
 
-        If ans = 1 Then
+        If ans = MsgBoxResult.Ok Then
             ' Text settings reset to a single space, not an empty string, so code reading them
             ' after a reset sees " ".
             My.Settings.AppDescription = " "

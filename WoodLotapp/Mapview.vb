@@ -6,12 +6,6 @@ Public Class Mapview
     ''' </summary>
     Private Sub FullMap_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim map As New System.Text.StringBuilder
-        Dim lat_min As Double = 0
-        Dim long_min As Double = 0
-        Dim lat_max As Double = 0
-        Dim long_max As Double = 0
-        Dim Xcenter As Double = 0
-        Dim Ycenter As Double = 0
         ' The combo text is trimmed before the substring, so the trimmed text needs at least 45
         ' characters.
         Dim projection As String = Form1.cmbProjection.Text.Trim.Substring(40, 5)
@@ -39,8 +33,6 @@ Public Class Mapview
         map.Append("</form> ")
         map.Append("</body>")
         map.Append("</html>")
-
-        Dim tex As String = map.ToString
 
         ' The post happens only after this document finishes loading.
         WebBrowser1.DocumentText = map.ToString

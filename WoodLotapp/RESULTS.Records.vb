@@ -137,7 +137,7 @@ Partial Public Class RESULTS
     End Sub
 
     Private Sub Tree_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Tree.KeyDown
-        If e.KeyValue = 46 Then
+        If e.KeyValue = Keys.Delete Then
             Dim nodeName As String = Tree.SelectedNode.Name
             Dim FC As Integer, Layer As Integer, Species As Integer
             Dim i As Integer, ii As Integer

@@ -416,7 +416,7 @@ Partial Public Class RESULTS
                     ' three spaces appended so Substring(0, 3) cannot throw on a short item, and
                     ' len1 caps the stored code at its own length. For example, item "AB" becomes
                     ' "AB   ", then "AB " and "AB", which matches a stored "AB".
-                    If (CType(codecombo.Items(s).ToString & "   ", String).Substring(0, 3).Trim = CType(FClist(SelectedFC).NonMapable(index).StockingStatus, String).Substring(0, len1).Trim) Then
+                    If ((codecombo.Items(s).ToString & "   ").Substring(0, 3).Trim = FClist(SelectedFC).NonMapable(index).StockingStatus.Substring(0, len1).Trim) Then
                         codecombo.Value = codecombo.Items(s)
                         Exit For
                     End If
@@ -433,7 +433,7 @@ Partial Public Class RESULTS
                     len1 = 3
                 End If
                 For s = 0 To codecombo.Items.Count - 1
-                    If (CType(codecombo.Items(s).ToString & "   ", String).Substring(0, 3).Trim = CType(FClist(SelectedFC).NonMapable(index).StockingType, String).Substring(0, len1).Trim) Then
+                    If ((codecombo.Items(s).ToString & "   ").Substring(0, 3).Trim = FClist(SelectedFC).NonMapable(index).StockingType.Substring(0, len1).Trim) Then
                         codecombo.Value = codecombo.Items(s)
                         Exit For
                     End If
@@ -469,7 +469,7 @@ Partial Public Class RESULTS
                 For s = 0 To codecombo.Items.Count - 1
                     ' Here the stored damage agent is padded with three spaces instead of capped
                     ' by len1. Either way Substring(0, 3) has enough characters.
-                    If (CType(codecombo.Items(s).ToString & "   ", String).Substring(0, 3).Trim = (CType(FClist(SelectedFC).LayerList(SelectedLayer).DamageAgent(index), String) & "   ").Substring(0, 3).Trim) Then
+                    If ((codecombo.Items(s).ToString & "   ").Substring(0, 3).Trim = (FClist(SelectedFC).LayerList(SelectedLayer).DamageAgent(index) & "   ").Substring(0, 3).Trim) Then
                         codecombo.Value = codecombo.Items(s)
                         Exit For
                     End If

@@ -70,7 +70,7 @@ Public Class ResultMapEdit
         SpatialViewer1.SpatialData = polygons
         SpatialViewer1.AttributeNames = shapeReader.AttributeNames
         SpatialViewer1.AttributeValues = shapeReader.AttributeValues
-        SpatialViewer1.GeometryType = 2
+        SpatialViewer1.GeometryType = SHARED_DEFINTIONS.SA_Geom_Type.POLYGON
         SpatialViewer1.AutoCenterMap()
         RESULTS.SpatialChanged = True
 

@@ -1,5 +1,6 @@
 Imports ShapeFileReader
 Imports CommonClasses
+Imports SpatialViewerControl
 
 Public Class RoadMapEdit
     Public map_minX As Double
@@ -22,7 +23,7 @@ Public Class RoadMapEdit
         SelectSeg = -1
 
         SpatialViewer1.SpatialData = FTA_Road.features
-        SpatialViewer1.GeometryType = 1
+        SpatialViewer1.GeometryType = SpatialViewer.GeometryTypes.Polyline
         SpatialViewer1.AutoCenterMap()
     End Sub
 
@@ -54,7 +55,7 @@ Public Class RoadMapEdit
         SpatialViewer1.SpatialData = Form1.polygons
         SpatialViewer1.AttributeNames = ShapeFile.AttributeNames
         SpatialViewer1.AttributeValues = ShapeFile.AttributeValues
-        SpatialViewer1.GeometryType = 1
+        SpatialViewer1.GeometryType = SpatialViewer.GeometryTypes.Polyline
         SpatialViewer1.AutoCenterMap()
 
         FTA_Road.SpatialChanged = True
@@ -74,7 +75,7 @@ Public Class RoadMapEdit
 
         Dim ShapeFile As New ShapeFileReader.ShapeFileReader
         ' Every file is read as polylines, whatever geometry it declares.
-        ShapeFile.GeometryTypeOverride = SpatialViewer1.GeometryTypes.Polyline
+        ShapeFile.GeometryTypeOverride = SpatialViewer.GeometryTypes.Polyline
         ShapeFile.DefaultDirectory = FTA_Road.ShapeDir
         ShapeFile.OpenFileDialog()
         ' Only a return of 0 counts as success; any other value stops here.
@@ -106,7 +107,7 @@ Public Class RoadMapEdit
         SpatialViewer1.SpatialData = FTA_Road.features
         SpatialViewer1.AttributeNames = ShapeFile.AttributeNames
         SpatialViewer1.AttributeValues = ShapeFile.AttributeValues
-        SpatialViewer1.GeometryType = 1
+        SpatialViewer1.GeometryType = SpatialViewer.GeometryTypes.Polyline
         SpatialViewer1.AutoCenterMap()
 
         ' Flags FTA_Road that its geometry was replaced.
