@@ -385,12 +385,10 @@ Public Class FTA_Road
                 If .ShowDialog() = Windows.Forms.DialogResult.OK Then
                     strFilename = .FileName
                     Dim slashpos As Integer
-                    Dim str As String
                     slashpos = strFilename.LastIndexOf("\")
                     ' The folder is kept with its trailing backslash and becomes the start folder
                     ' of the next open dialog.
-                    str = strFilename.Substring(0, slashpos + 1)
-                    SubmissionDir = str
+                    SubmissionDir = strFilename.Substring(0, slashpos + 1)
                 Else
                     Exit Sub
                 End If
@@ -678,15 +676,15 @@ Public Class FTA_Road
 
     Private Sub txtPhone_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPhone.Leave
         Dim temp As Double
-        Dim bool As Boolean = False
+        Dim bError As Boolean = False
         Try
             temp = Double.Parse(txtPhone.Text.Trim)
         Catch
-            bool = True
+            bError = True
         End Try
 
         ' Any 10-character text that Double.Parse accepts passes this check.
-        If txtPhone.Text.Trim.Length <> 10 Or bool Then
+        If txtPhone.Text.Trim.Length <> 10 Or bError Then
             MsgBox("Make sure it is a valid Phone number.  Numeric and 10 digits with no spaces, -, or ()")
             txtPhone.ForeColor = Color.Red
             Exit Sub
@@ -696,15 +694,15 @@ Public Class FTA_Road
 
     Private Sub txtClient_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtClient.Leave
         Dim temp As Double
-        Dim bool As Boolean = False
+        Dim bError As Boolean = False
         Try
             temp = Double.Parse(txtClient.Text.Trim)
         Catch
-            bool = True
+            bError = True
         End Try
 
         ' Any 8-character text that Double.Parse accepts passes this check.
-        If txtClient.Text.Trim.Length <> 8 Or bool Then
+        If txtClient.Text.Trim.Length <> 8 Or bError Then
             MsgBox("Make sure it is a valid client number.  Numeric and 8 digits")
             txtClient.ForeColor = Color.Red
             Exit Sub

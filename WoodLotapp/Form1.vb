@@ -590,7 +590,7 @@ Public Class Form1
 
     Private Sub btnOpenSub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOpenSub.Click
 
-        Dim ShapeFileName As String = ""
+        Dim SubmissionFileName As String = ""
         Dim temp_minX As Double
         Dim temp_minY As Double
         Dim temp_maxX As Double
@@ -602,12 +602,11 @@ Public Class Form1
                 .Filter =
                   "Text files (*.xml)|*.xml|All files|*.*"
                 If .ShowDialog = DialogResult.OK Then
-                    ShapeFileName = .FileName
-                    Dim point As Integer = ShapeFileName.LastIndexOf("\")
+                    SubmissionFileName = .FileName
+                    Dim lastSlash As Integer = SubmissionFileName.LastIndexOf("\")
                     ' Keeps the path up to and including the last backslash, so "C:\subs\a.xml"
                     ' gives "C:\subs\", which becomes the next starting folder.
-                    Dim tempDir As String = ShapeFileName.Substring(0, point + 1)
-                    SubmissionDir = tempDir
+                    SubmissionDir = SubmissionFileName.Substring(0, lastSlash + 1)
                 Else
                     Exit Sub
                 End If
@@ -632,7 +631,7 @@ Public Class Form1
         ' A file that does not load, or is not laid out as below, is reported and the blocks
         ' already loaded are kept.
         Try
-            xFile = System.Xml.Linq.XElement.Load(ShapeFileName)
+            xFile = System.Xml.Linq.XElement.Load(SubmissionFileName)
 
 
             ' The first child node is taken as the metadata and the second as the content, so the

@@ -4,7 +4,7 @@ Public Class Mapview
     ''' Builds a page that posts a hidden form to the map service as soon as it loads. Target _top
     ''' means the browser navigates away from this page.
     ''' </summary>
-    Private Sub FullMap_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Mapview_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim map As New System.Text.StringBuilder
         ' The combo text is trimmed before the substring, so the trimmed text needs at least 45
         ' characters.

@@ -52,7 +52,7 @@ Partial Class RESULTS
     Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
     Friend WithEvents txtLYR_BasalArea As System.Windows.Forms.TextBox
     Friend WithEvents txtLYR_TotalStems As System.Windows.Forms.TextBox
-    Friend WithEvents txtLYR_rownClosure As System.Windows.Forms.TextBox
+    Friend WithEvents txtLYR_CrownClosure As System.Windows.Forms.TextBox
     Friend WithEvents Label24 As System.Windows.Forms.Label
     Friend WithEvents Label25 As System.Windows.Forms.Label
     Friend WithEvents TabPage6 As System.Windows.Forms.TabPage

@@ -58,7 +58,7 @@ Partial Class RESULTS
         Me.TabPage5 = New System.Windows.Forms.TabPage()
         Me.txtLYR_BasalArea = New System.Windows.Forms.TextBox()
         Me.txtLYR_TotalStems = New System.Windows.Forms.TextBox()
-        Me.txtLYR_rownClosure = New System.Windows.Forms.TextBox()
+        Me.txtLYR_CrownClosure = New System.Windows.Forms.TextBox()
         Me.Label24 = New System.Windows.Forms.Label()
         Me.Label25 = New System.Windows.Forms.Label()
         Me.TabPage6 = New System.Windows.Forms.TabPage()
@@ -1253,12 +1253,12 @@ Partial Class RESULTS
         Me.Label57.TabIndex = 127
         Me.Label57.Text = "Crown Closure"
         '
-        'txtLYR_rownClosure
+        'txtLYR_CrownClosure
         '
-        Me.txtLYR_rownClosure.Location = New System.Drawing.Point(185, 70)
-        Me.txtLYR_rownClosure.Name = "txtLYR_rownClosure"
-        Me.txtLYR_rownClosure.Size = New System.Drawing.Size(200, 24)
-        Me.txtLYR_rownClosure.TabIndex = 128
+        Me.txtLYR_CrownClosure.Location = New System.Drawing.Point(185, 70)
+        Me.txtLYR_CrownClosure.Name = "txtLYR_CrownClosure"
+        Me.txtLYR_CrownClosure.Size = New System.Drawing.Size(200, 24)
+        Me.txtLYR_CrownClosure.TabIndex = 128
         '
         'Label58
         '
@@ -1728,7 +1728,7 @@ Partial Class RESULTS
         Me.TabPage5.Controls.Add(Me.Label59)
         Me.TabPage5.Controls.Add(Me.txtLYR_TotalStems)
         Me.TabPage5.Controls.Add(Me.Label58)
-        Me.TabPage5.Controls.Add(Me.txtLYR_rownClosure)
+        Me.TabPage5.Controls.Add(Me.txtLYR_CrownClosure)
         Me.TabPage5.Controls.Add(Me.Label57)
         Me.TabPage5.Controls.Add(Me.txtLYR_BasalArea)
         Me.TabPage5.Controls.Add(Me.Label25)

@@ -124,10 +124,10 @@ Partial Public Class RESULTS
                 Dim pen2 As Pen = New Pen(Color.Turquoise, 6)
 
                 ' Define transformation parameters.
-                Dim cx As Double = map_center.X - map_width / 2
-                Dim cy As Double = map_center.Y - map_height / 2
-                Dim xmin As Double = map_center.X + map_width / 2
-                Dim ymin As Double = map_center.Y + map_height / 2
+                Dim xmin As Double = map_center.X - map_width / 2
+                Dim ymin As Double = map_center.Y - map_height / 2
+                Dim xmax As Double = map_center.X + map_width / 2
+                Dim ymax As Double = map_center.Y + map_height / 2
 
                 For k = 0 To poly.Count - 1 Step 1
                     Dim curr_poly As List(Of PointD) = poly(k)
@@ -136,12 +136,12 @@ Partial Public Class RESULTS
                         Dim new_pt As New PointD
                         ' Screen X is the distance from the left edge divided by map units per
                         ' pixel. With map_center (100, 200), map_width 50, map_height 40 and a
-                        ' 500x400 box, cx is 75 and cy is 180, so point (100, 200) maps to (250,
+                        ' 500x400 box, xmin is 75 and ymin is 180, so point (100, 200) maps to (250,
                         ' 200), the box centre.
-                        new_pt.X = (curr_poly(i).X - cx) / ((xmin - cx) / PictureBox1.Width)
+                        new_pt.X = (curr_poly(i).X - xmin) / ((xmax - xmin) / PictureBox1.Width)
                         ' Y is subtracted from the box height because map Y grows upward and
                         ' screen Y grows downward.
-                        new_pt.Y = PictureBox1.Height - (curr_poly(i).Y - cy) / ((ymin - cy) / PictureBox1.Height)
+                        new_pt.Y = PictureBox1.Height - (curr_poly(i).Y - ymin) / ((ymax - ymin) / PictureBox1.Height)
                         new_poly.Add(new_pt)
                     Next i
 

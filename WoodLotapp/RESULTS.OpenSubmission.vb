@@ -18,7 +18,7 @@ Partial Public Class RESULTS
         Dim xmlDoc As XElement = Nothing
         Dim xel As XElement
         Dim xmlDoc2 As XElement
-        Dim emailaddress, telephoneNumber, distriictCode, clientCode, clientLocationCode, licenseeContact, batchReferenceDate As String
+        Dim emailaddress, telephoneNumber, districtCode, clientCode, clientLocationCode, licenseeContact, batchReferenceDate As String
         Dim validationIndicator As String
         Dim licenceNumber As String
         Dim cuttingPermitID As String
@@ -58,8 +58,7 @@ Partial Public Class RESULTS
                     ' example, "D:\data\file.xml" gives "D:\data\". With no backslash, j is -1 and
                     ' the folder becomes "".
                     j = path1.LastIndexOf("\")
-                    Dim path3 As String = path1.Substring(0, j + 1)
-                    SubmissionDir = path3
+                    SubmissionDir = path1.Substring(0, j + 1)
                 Else
                     Exit Sub
                 End If
@@ -95,7 +94,7 @@ Partial Public Class RESULTS
         'Note: Some attributes are not Null (eg. all FCP.) but if statements are included to protect code 
         ' that initializes those attributes for future reports 
         ' these details are in RST tag
-        distriictCode = xel.Descendants("SubmissionMetadata").Elements("districtCode").Value
+        districtCode = xel.Descendants("SubmissionMetadata").Elements("districtCode").Value
         clientCode = xel.Descendants("SubmissionMetadata").Elements("clientCode").Value
         clientLocationCode = xel.Descendants("SubmissionMetadata").Elements("clientLocationCode").Value
         licenseeContact = xel.Descendants("SubmissionMetadata").Elements("licenseeContact").Value
@@ -106,7 +105,7 @@ Partial Public Class RESULTS
         ' Drops the "mailto:" prefix; a missing or shorter address gives an empty box.
         txtEmail.Text = Mid(emailaddress, 8)
         txtPhone.Text = telephoneNumber
-        cmbDistrict.Text = distriictCode
+        cmbDistrict.Text = districtCode
         txtClient.Text = clientCode
         txtClientLoc.Text = clientLocationCode
         txtClientContact.Text = licenseeContact

@@ -17,7 +17,7 @@ Partial Public Class RESULTS
         End If
         Layer = FClist(SelectedFC).LayerList(SelectedLayer)
         Layer.BasalArea = txtLYR_BasalArea.Text.Trim
-        Layer.CrownClosure = txtLYR_rownClosure.Text.Trim
+        Layer.CrownClosure = txtLYR_CrownClosure.Text.Trim
         Layer.LayerCode = cmbLYR_LayerCode.Text
         Layer.TotalStems = txtLYR_TotalStems.Text.Trim
         Layer.TotalWellSpaced = txtLYR_TotalWellSpaced.Text.Trim

@@ -10,14 +10,14 @@ Partial Public Class RESULTS
 #Region " Events used to validation input "
     Private Sub txtEmail_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtEmail.Leave
         Dim EmailAddress As String
-        Dim bad As Integer
+        Dim atIndex As Integer
 
         EmailAddress = txtEmail.Text
 
-        bad = EmailAddress.IndexOf("@")
+        atIndex = EmailAddress.IndexOf("@")
         ' Trim first, so only leading and trailing spaces are allowed. Any inner space or a
         ' missing "@" fails.
-        If bad = -1 Or Not EmailAddress.Trim.IndexOf(" ") = -1 Then
+        If atIndex = -1 Or Not EmailAddress.Trim.IndexOf(" ") = -1 Then
             MsgBox("Make sure it is a valid email", MsgBoxStyle.OkOnly)
             txtEmail.ForeColor = Color.Red
         Else
@@ -455,7 +455,7 @@ Partial Public Class RESULTS
             txtLYR_BasalArea.Text = FClist(SelectedFC).LayerList(SelectedLayer).BasalArea
             cmbLYR_LayerCode.Text = FClist(SelectedFC).LayerList(SelectedLayer).LayerCode & "  "
             txtLYR_TotalStems.Text = FClist(SelectedFC).LayerList(SelectedLayer).TotalStems
-            txtLYR_rownClosure.Text = FClist(SelectedFC).LayerList(SelectedLayer).CrownClosure
+            txtLYR_CrownClosure.Text = FClist(SelectedFC).LayerList(SelectedLayer).CrownClosure
             txtLYR_TotalWellSpaced.Text = FClist(SelectedFC).LayerList(SelectedLayer).TotalWellSpaced
             txtLYR_WellSpaced.Text = FClist(SelectedFC).LayerList(SelectedLayer).WellSpaced
             txtLYR_FreeGrowing.Text = FClist(SelectedFC).LayerList(SelectedLayer).FreeGrowing

@@ -25,7 +25,7 @@ Partial Class RoadMapEdit
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.btnLoadShape = New System.Windows.Forms.Button
         Me.btnFullMap = New System.Windows.Forms.Button
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.btnReturn = New System.Windows.Forms.Button
         Me.btnCancel = New System.Windows.Forms.Button
         Me.OpenFileDialog1 = New System.Windows.Forms.OpenFileDialog
         Me.SpatialViewer1 = New SpatialViewerControl.SpatialViewer
@@ -38,7 +38,7 @@ Partial Class RoadMapEdit
         Me.Panel2.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.Panel2.Controls.Add(Me.btnLoadShape)
         Me.Panel2.Controls.Add(Me.btnFullMap)
-        Me.Panel2.Controls.Add(Me.Button1)
+        Me.Panel2.Controls.Add(Me.btnReturn)
         Me.Panel2.Controls.Add(Me.btnCancel)
         Me.Panel2.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.Panel2.Location = New System.Drawing.Point(0, 534)
@@ -68,15 +68,15 @@ Partial Class RoadMapEdit
         Me.btnFullMap.UseVisualStyleBackColor = True
         Me.btnFullMap.Visible = False
         '
-        'Button1
+        'btnReturn
         '
-        Me.Button1.Location = New System.Drawing.Point(476, 4)
-        Me.Button1.Margin = New System.Windows.Forms.Padding(4)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(153, 34)
-        Me.Button1.TabIndex = 24
-        Me.Button1.Text = "Return To Attributes"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnReturn.Location = New System.Drawing.Point(476, 4)
+        Me.btnReturn.Margin = New System.Windows.Forms.Padding(4)
+        Me.btnReturn.Name = "btnReturn"
+        Me.btnReturn.Size = New System.Drawing.Size(153, 34)
+        Me.btnReturn.TabIndex = 24
+        Me.btnReturn.Text = "Return To Attributes"
+        Me.btnReturn.UseVisualStyleBackColor = True
         '
         'btnCancel
         '
@@ -123,7 +123,7 @@ Partial Class RoadMapEdit
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
     Friend WithEvents btnFullMap As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnReturn As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents SpatialViewer1 As SpatialViewerControl.SpatialViewer
     Friend WithEvents btnLoadShape As System.Windows.Forms.Button

@@ -125,7 +125,7 @@ Public Class RoadMapEdit
     ''' <summary>
     ''' Copies the viewer's data back to FTA_Road before closing; Cancel closes without this step.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btnReturn_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReturn.Click
         FTA_Road.features = SpatialViewer1.SpatialData
         Me.Close()
     End Sub

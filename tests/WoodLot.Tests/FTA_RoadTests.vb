@@ -15,7 +15,7 @@ Public Class FTA_RoadTests
                                                                    Answer(Sub() Click(m.btnLoadShape), FileName(file & ".shp"))
                                                                    Assert.Equal(3, m.SpatialViewer1.SpatialData.Count)
                                                                    Click(m.SpatialViewer1.btnReverse)
-                                                                   Click(m.Button1)
+                                                                   Click(m.btnReturn)
                                                                End Sub))
     End Sub
 

@@ -109,7 +109,7 @@ Public Class RESULTSTests
                       Type(f.dgvNonMappable, 0, 3, "0.4")
                       Press(f.btnAddLayer)
                       Assert.Equal(4, f.TabControl1.SelectedIndex)
-                      Edit(f.txtLYR_rownClosure, "40")
+                      Edit(f.txtLYR_CrownClosure, "40")
                       Type(f.grdLYR_Damage, 0, 0, "INVALID VALUE")
                       Type(f.grdLYR_Damage, 0, 1, "10")
                       Type(f.grdLYR_Damage, 0, 2, "0.2")
