@@ -190,7 +190,7 @@ Public Class MainMenu
                 Else
 
                     'Now check if the next poly fragment is inside one of the outer rings
-                    Dim holerr As Boolean = False
+                    Dim isHole As Boolean = False
                     For k = 0 To outer.Count - 1                            'loop thru out number here.
                         Dim pt As New PointD
                         ' The test uses the ring's second vertex. If that vertex lies on an outer
@@ -200,11 +200,11 @@ Public Class MainMenu
                         ' Only outer rings found so far are tested, and the first ring that
                         ' contains the point wins.
                         If PointInPoly(pt, outer.Item(k)) Then
-                            holerr = True
+                            isHole = True
                             Exit For
                         End If
                     Next
-                    If holerr Then
+                    If isHole Then
                         hole.Add(pb)
                         ' After Exit For, k still holds the containing outer index.
                         ih.Add(k)                                           'Capture index to outer ring that current is inside of

@@ -104,7 +104,6 @@ Public Class MapEdit
             ' This call reads columns 35 to 44 of the combo text, so that text needs at least 45
             ' characters.
             MainMenu.GeneratePolygonGML(newPolyData, Form1.cmbProjection.Text.Substring(35, 10).Trim, gmlAll)
-            Dim curPoly As String = gmlAll.ToString
             gmlAll.Append("</GEOMETRY>")
             gmlAll.Append("<ANTIALIASING>false</ANTIALIASING>")
             gmlAll.Append("<BOUNDARY>true</BOUNDARY>")

@@ -129,7 +129,6 @@ Partial Public Class RESULTS
             Tree.Nodes.Item(0).Nodes.Insert(0, newKey)
 
             Dim opening_att As New OpeningAttr
-            Dim TempStr As New Collections.ArrayList
             OpeningAttribute = opening_att
             OpeningAttribute.GrossArea = "0"
             OpeningAttribute.LicenseeID = " "
