@@ -161,7 +161,7 @@ Public Class SpatialViewer
     ''' <summary>
     ''' -1 in each of these means nothing is selected.
     ''' </summary>
-    Private Sub MapZoom_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub SpatialViewer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SelectedFeature = -1
         SelectSeg = -1
         SelectRing = -1
@@ -195,13 +195,13 @@ Public Class SpatialViewer
     ''' wrap to node 0 after the last node.
     ''' </summary>
     Private Sub btnSelSeg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelSeg.Click
-        If GeometryType = 0 Then Exit Sub
+        If GeometryType = GeometryTypes.Point Then Exit Sub
         'turn on segment controls.
         chkMarkAngle.Enabled = True
         chkMarkTol.Enabled = True
         txtAngle.Enabled = True
         txtTol.Enabled = True
-        If GeometryType = 1 Then
+        If GeometryType = GeometryTypes.Polyline Then
             If SelectedFeature > -1 Then
                 If SelectSeg > -1 Then
                     If rdbNodes.Checked Then
@@ -265,7 +265,7 @@ Public Class SpatialViewer
 
         ' Polygon rings are stored back to back in one list, and each ring is closed by repeating
         ' its first point.
-        If GeometryType = 2 Then
+        If GeometryType = GeometryTypes.Polygon Then
             SelectRing = -1
             If SelectedFeature > -1 Then
                 If SelectSeg > -1 And rdbNodes.Checked Then
@@ -567,7 +567,7 @@ Public Class SpatialViewer
     ''' features into the first one.
     ''' </summary>
     Private Sub btnReverse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnReverse.Click
-        If GeometryType = 2 Then
+        If GeometryType = GeometryTypes.Polygon Then
             If SelectedFeature > -1 Then
                 If SelectRing > -1 Then
                     ' we dont want to reverse the end point since it is also the start point.
@@ -917,9 +917,9 @@ Public Class SpatialViewer
 
             ' Type 0 leaves the controls as they are.
             Select Case p_GeometryType
-                Case 0 'Points
+                Case GeometryTypes.Point 'Points
 
-                Case 1 'LineStrings
+                Case GeometryTypes.Polyline 'LineStrings
                     chkFillAll.Visible = False
                     chkFillSel.Visible = False
                     btnSelect.Text = "Line"
@@ -927,7 +927,7 @@ Public Class SpatialViewer
                     btnReverse.Text = "Stitch Line"
                     btnAppend.Visible = False
 
-                Case 2 'polygons
+                Case GeometryTypes.Polygon 'polygons
                     chkFillAll.Visible = True
                     chkFillSel.Visible = True
                     btnSelect.Text = "Poly"
@@ -1027,7 +1027,7 @@ Public Class SpatialViewer
                 screenRings.Add(ptfs)
             Next r
 
-            If GeometryType = 2 And (chkFillAll.Checked Or (chkFillSel.Checked And selected)) Then
+            If GeometryType = GeometryTypes.Polygon And (chkFillAll.Checked Or (chkFillSel.Checked And selected)) Then
                 ' Alternate filling leaves the holes open.
                 Dim path As New Drawing2D.GraphicsPath(Drawing2D.FillMode.Alternate)
                 For r = 0 To rings.Count - 1
@@ -1040,13 +1040,13 @@ Public Class SpatialViewer
                 Dim ring As List(Of PointD) = rings(r)
                 Dim ptfs() As PointF = screenRings(r)
                 Select Case GeometryType
-                    Case 0
+                    Case GeometryTypes.Point
                         For n = 0 To ptfs.Length - 1
                             g.DrawRectangle(pen, ptfs(n).X - 3, ptfs(n).Y - 3, 6, 6)
                         Next n
-                    Case 1
+                    Case GeometryTypes.Polyline
                         If ptfs.Length > 1 Then g.DrawLines(pen, ptfs)
-                    Case 2
+                    Case GeometryTypes.Polygon
                         ' Within a selected feature only the selected ring, if any, is highlighted.
                         If ptfs.Length < 2 Then
                         ElseIf selected And SelectRing > -1 And SelectRing <> r Then
@@ -1067,10 +1067,10 @@ Public Class SpatialViewer
                     ' a line's end nodes have no angle.
                     Dim A As PointD = Nothing
                     Dim c As PointD = Nothing
-                    If GeometryType = 2 And n = 0 And ring.Count > 2 Then
+                    If GeometryType = GeometryTypes.Polygon And n = 0 And ring.Count > 2 Then
                         A = ring(ring.Count - 2)
                         c = ring(1)
-                    ElseIf (GeometryType = 2 And n < ring.Count - 1 And ring.Count > 2) Or (GeometryType = 1 And n > 0 And n < ring.Count - 1) Then
+                    ElseIf (GeometryType = GeometryTypes.Polygon And n < ring.Count - 1 And ring.Count > 2) Or (GeometryType = GeometryTypes.Polyline And n > 0 And n < ring.Count - 1) Then
                         A = ring(n - 1)
                         c = ring(n + 1)
                     End If
@@ -1114,7 +1114,7 @@ Public Class SpatialViewer
     ''' </summary>
     Private Function Parts(ByVal pts As List(Of PointD)) As List(Of List(Of PointD))
         Dim result As New List(Of List(Of PointD))
-        If GeometryType <> 2 Then
+        If GeometryType <> GeometryTypes.Polygon Then
             result.Add(pts)
             Return result
         End If
