@@ -917,9 +917,9 @@ Public Class SpatialViewer
 
             ' Type 0 leaves the controls as they are.
             Select Case p_GeometryType
-                Case GeometryTypes.Point 'Points
+                Case GeometryTypes.Point
 
-                Case GeometryTypes.Polyline 'LineStrings
+                Case GeometryTypes.Polyline
                     chkFillAll.Visible = False
                     chkFillSel.Visible = False
                     btnSelect.Text = "Line"
@@ -927,7 +927,7 @@ Public Class SpatialViewer
                     btnReverse.Text = "Stitch Line"
                     btnAppend.Visible = False
 
-                Case GeometryTypes.Polygon 'polygons
+                Case GeometryTypes.Polygon
                     chkFillAll.Visible = True
                     chkFillSel.Visible = True
                     btnSelect.Text = "Poly"
