@@ -55,7 +55,7 @@ Module Ui
     End Sub
 
     ''' <summary>
-    ''' Runs action; each modal window it opens (those already open are left alone) is handed
+    ''' Runs action; each modal window it opens (those already showing are left alone) is handed
     ''' in turn to the next answer, which closes it. A message box that comes while a window of
     ''' the program is awaited, or with no answer left, is acknowledged with OK; any other window
     ''' with no answer left is cancelled. Returns the texts of the message boxes.
@@ -64,7 +64,8 @@ Module Ui
         Dim texts As New List(Of String)
         Dim failure As Exception = Nothing
         Dim pending As New Queue(Of Action(Of Form))(answers)
-        Dim handled As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form))
+        ' A closed default instance may still be listed; it is answered when it opens again.
+        Dim handled As New HashSet(Of Form)(Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible))
         Dim timer As New Timer With {.Interval = 50}
         AddHandler timer.Tick,
             Sub()
